@@ -1,0 +1,22 @@
+' Build step: writes a copy of a reference System.Data.dll whose System.Data.OleDb types are
+' non-public, so that the compiler takes the Jet stand-in's types of that namespace instead.
+Imports Mono.Cecil
+
+Module Program
+    Function Main(args As String()) As Integer
+        If args.Length <> 2 Then
+            Console.Error.WriteLine("HideOleDb <System.Data.dll> <copy.dll>")
+            Return 2
+        End If
+        Dim resolver As New DefaultAssemblyResolver()
+        resolver.AddSearchDirectory(IO.Path.GetDirectoryName(IO.Path.GetFullPath(args(0))))
+        Using assembly = AssemblyDefinition.ReadAssembly(args(0), New ReaderParameters With {.AssemblyResolver = resolver})
+            For Each t As TypeDefinition In assembly.MainModule.Types
+                If t.Namespace = "System.Data.OleDb" Then t.IsPublic = False
+            Next
+            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(IO.Path.GetFullPath(args(1))))
+            assembly.Write(args(1))
+        End Using
+        Return 0
+    End Function
+End Module
