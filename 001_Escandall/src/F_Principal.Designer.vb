@@ -186,6 +186,7 @@ Partial Class F_Principal
         DockPaneStripToolWindowGradient1.InactiveTabGradient = TabGradient7
         DockPaneStripSkin1.ToolWindowGradient = DockPaneStripToolWindowGradient1
         DockPanelSkin1.DockPaneStripSkin = DockPaneStripSkin1
+        Me.DP.DocumentStyle = WeifenLuo.WinFormsUI.Docking.DocumentStyle.DockingMdi
         Me.DP.Skin = DockPanelSkin1
         Me.DP.TabIndex = 9
         Me.DP.Visible = False

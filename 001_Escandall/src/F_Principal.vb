@@ -105,7 +105,7 @@ Public Class F_Principal
         Frm.MdiParent = Me
     End Sub
 
-    Public Function Classe_F_Principal(ByVal Formulari As System.Windows.Forms.Form) As Boolean
+    Public Function Classe_F_Principal(ByVal Formulari As System.Windows.Forms.Form) As Boolean Implements Dependencies.I_Principal.Classe_F_Principal
         If TypeOf Formulari Is F_Principal Then Return True Else Return False
     End Function
     Public Sub AplicarPermisos() Implements M_Interfaces.IForms.AplicarPermisos
@@ -124,7 +124,7 @@ Public Class F_Principal
 
     End Sub
 
-    Public Sub ActivarMenu(ByVal Inici As Boolean)
+    Public Sub ActivarMenu(ByVal Inici As Boolean) Implements Dependencies.I_Principal.ActivarMenu
         If Inici Then
             Me.M_CanviUsuari.Enabled = False
             Me.M_Idiomes.Enabled = True

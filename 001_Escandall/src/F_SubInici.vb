@@ -142,6 +142,10 @@ Partial Friend Class F_SubInici
                         AZ_5333883349634344 = 20120804
                     End If
 
+                    If AZ_5333883349634344 = 20120804 Then
+                        Dim Activacio As New F_Activacio With {.VincDe = Me}
+                        Activacio.ShowDialog()
+                    End If
                     Me.Close()
 
                 Else

@@ -7,9 +7,8 @@ Imports MelviTor.M_Connexio
 Module M_Principal
     Friend Const ProductId As String = "D337C819-9DA1-4329-B33E-089987190CD22"
     Public Sub Main()
-        Dim VC As New F_Principal
-        VC.Tag = "1"
-        VC.Show()
+        F_Principal.Tag = "1"
+        Application.Run(F_Principal)
     End Sub
     Friend EquipId As String
     Friend MachineID As String

@@ -1,5 +1,5 @@
 Imports WeifenLuo.WinFormsUI.Docking
-Module M_Forms
+Public Module M_Forms
     Public Const VERSIO = "Escandall by ZALTAREX 1.06"
     Public Const Programari_REST = "Escandall"
     Public Const Versio_REST = "1.06"
@@ -72,7 +72,7 @@ Module M_Forms
     ''' Only top-level controls and the direct children of tab pages are visited. Controls inside
     ''' panels or group boxes get no focus handlers.
     ''' </summary>
-    Public Sub Carregar_Form(ByVal i_Form As Form, ByVal O_TT As ToolTip)
+    Public Sub Carregar_Form(ByVal i_Form As Form, Optional ByVal O_TT As ToolTip = Nothing)
         ' Recorrido de cada control asi como su reconocimiento 
         For Each CTL As Control In i_form.Controls
             If TypeOf CTL Is TextBox Or TypeOf CTL Is ComboBox Or _

@@ -259,7 +259,7 @@ Public Class F_UsuarisM
 
 #Region "Implements"
 
-    Public Sub AplicarPermisos()
+    Public Sub AplicarPermisos() Implements MelviTor.M_Interfaces.IForms.AplicarPermisos
 
         ' This writes "W" into the shared M_Permisos.P_Usuaris itself, not only the local copy, so
         ' later readers of that value also see write access.

@@ -1,0 +1,31 @@
+Public Module M_Usuaris
+
+    ''' <summary>
+    ''' Inserts a user with the next free code and returns his row, which F_Usuari opens through Tag.
+    ''' </summary>
+    Public Function Crear_Usuari() As DataRow
+        Dim Codi As String = M_Comuns.Nou_Codi("USUARIS")
+        Dim CMD As OleDbCommand = M_Connexio.BD.CreateCommand
+        CMD.CommandText = "INSERT INTO USUARIS (CODI_USU, IDIOMA_USU) VALUES (?, ?)"
+        CMD.Parameters.AddWithValue("@CODI_USU", Codi)
+        CMD.Parameters.AddWithValue("@IDIOMA_USU", M_Permisos.U_IDIOMA)
+        CMD.ExecuteNonQuery()
+
+        Dim DT As New DataTable
+        Dim DA As New OleDbDataAdapter("SELECT * FROM USUARIS WHERE CODI_USU = ?", M_Connexio.BD)
+        DA.SelectCommand.Parameters.AddWithValue("@CODI_USU", Codi)
+        DA.Fill(DT)
+        Return DT.Rows(0)
+    End Function
+
+    ''' <summary>
+    ''' Deletes the user; returns whether a row went.
+    ''' </summary>
+    Public Function Esborrar_Usuari(ByVal Codi As String) As Boolean
+        Dim CMD As OleDbCommand = M_Connexio.BD.CreateCommand
+        CMD.CommandText = "DELETE FROM USUARIS WHERE CODI_USU = ?"
+        CMD.Parameters.AddWithValue("@CODI_USU", Codi)
+        Return CMD.ExecuteNonQuery() > 0
+    End Function
+
+End Module
