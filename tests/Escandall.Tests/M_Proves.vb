@@ -1,0 +1,38 @@
+''' <summary>
+''' Runs every Public Sub of the test classes (names starting "Proves_") in the order written, one
+''' process, the program's state shared as when it runs; prints "N passed, N failed".
+''' </summary>
+Module M_Proves
+
+    Function Main() As Integer
+        Dim Passades As Integer, Fallades As Integer
+        Dim Classes = GetType(M_Proves).Assembly.GetTypes().Where(Function(T) T.Name.StartsWith("Proves_")).OrderBy(Function(T) T.Name)
+        For Each Classe As Type In Classes
+            Dim Objecte As Object = Activator.CreateInstance(Classe)
+            For Each Metode In Classe.GetMethods(Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.DeclaredOnly).OrderBy(Function(M) M.MetadataToken)
+                Dim Nom As String = Classe.Name & "." & Metode.Name
+                Try
+                    Metode.Invoke(Objecte, Nothing)
+                    Passades += 1
+                    Console.WriteLine("PASS " & Nom)
+                Catch ex As Reflection.TargetInvocationException
+                    Fallades += 1
+                    Console.WriteLine("FAIL " & Nom & ": " & ex.InnerException.ToString)
+                Finally
+                    M_Automat.Netejar()
+                End Try
+            Next
+        Next
+        Console.WriteLine(Passades & " passed, " & Fallades & " failed")
+        Return If(Fallades = 0, 0, 1)
+    End Function
+
+    Sub Comprova(ByVal Condicio As Boolean, ByVal Que As String)
+        If Not Condicio Then Throw New Exception("expected: " & Que)
+    End Sub
+
+    Sub Igual(ByVal Esperat As Object, ByVal Obtingut As Object, ByVal Que As String)
+        If Not Object.Equals(Esperat, Obtingut) Then Throw New Exception(Que & ": expected <" & CStr(Esperat) & "> got <" & CStr(Obtingut) & ">")
+    End Sub
+
+End Module
