@@ -187,7 +187,7 @@ Partial Class F_Principal
         DockPaneStripSkin1.ToolWindowGradient = DockPaneStripToolWindowGradient1
         DockPanelSkin1.DockPaneStripSkin = DockPaneStripSkin1
         Me.DP.DocumentStyle = WeifenLuo.WinFormsUI.Docking.DocumentStyle.DockingMdi
-        Me.DP.Skin = DockPanelSkin1
+        Me.DP.Theme = New DockTheme.PlainTheme(DockPanelSkin1)
         Me.DP.TabIndex = 9
         Me.DP.Visible = False
         '

@@ -12,7 +12,9 @@ Public Module M_Usuaris
         CMD.ExecuteNonQuery()
 
         Dim DT As New DataTable
-        Dim DA As New OleDbDataAdapter("SELECT * FROM USUARIS WHERE CODI_USU = ?", M_Connexio.BD)
+        Dim DA As New OleDbDataAdapter
+        DA.SelectCommand = M_Connexio.BD.CreateCommand
+        DA.SelectCommand.CommandText = "SELECT * FROM USUARIS WHERE CODI_USU = ?"
         DA.SelectCommand.Parameters.AddWithValue("@CODI_USU", Codi)
         DA.Fill(DT)
         Return DT.Rows(0)
