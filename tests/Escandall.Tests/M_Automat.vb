@@ -43,7 +43,8 @@ Module M_Automat
             If Index >= 0 Then
                 Dim Accio = Respostes(Index).Value
                 Respostes.RemoveAt(Index)
-                Accio(F)
+                ' Run from the message loop, not inside Tick, so that the windows it opens are answered too.
+                F.BeginInvoke(Accio, F)
             End If
         Next
     End Sub

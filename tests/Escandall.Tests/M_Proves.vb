@@ -27,6 +27,13 @@ Module M_Proves
         Return If(Fallades = 0, 0, 1)
     End Function
 
+    ''' <summary>The main window the program's own code addresses (My.Forms' default instance).</summary>
+    ReadOnly Property Principal As F_Principal
+        Get
+            Return Escandall.My.MyProject.Forms.F_Principal
+        End Get
+    End Property
+
     Sub Comprova(ByVal Condicio As Boolean, ByVal Que As String)
         If Not Condicio Then Throw New Exception("expected: " & Que)
     End Sub
