@@ -34,6 +34,20 @@ Module M_Proves
         End Get
     End Property
 
+    ''' <summary>Runs a form's private handler, as its control's event would.</summary>
+    Function Invoca(ByVal Objecte As Object, ByVal Nom As String, ByVal ParamArray Arguments() As Object) As Object
+        Return Objecte.GetType.GetMethod(Nom, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Objecte, Arguments)
+    End Function
+
+    Function Consulta(ByVal SQL As String, ByVal ParamArray Valors() As Object) As Object
+        Dim CMD As OleDbCommand = M_Connexio.BD.CreateCommand
+        CMD.CommandText = SQL
+        For Each V In Valors
+            CMD.Parameters.AddWithValue("@P", V)
+        Next
+        Return CMD.ExecuteScalar
+    End Function
+
     Sub Comprova(ByVal Condicio As Boolean, ByVal Que As String)
         If Not Condicio Then Throw New Exception("expected: " & Que)
     End Sub
