@@ -9,6 +9,10 @@ Public Class F_Help
         L_VERSIO.Text = MelviTor.M_Forms.VERSIO
     End Sub
 
+    Private Sub F_Help_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        Finalitzar()
+    End Sub
+
     Private Sub B_Sortir_Click(sender As System.Object, e As System.EventArgs) Handles B_Sortir.Click
         Close()
     End Sub
@@ -18,7 +22,7 @@ Public Class F_Help
     End Sub
 
     Public Sub Finalitzar() Implements MelviTor.M_Interfaces.IForms.Finalitzar
-
+        Dispose()
     End Sub
 
     Public Sub Guardar(Registre As System.Data.DataRow) Implements MelviTor.M_Interfaces.IForms.Guardar

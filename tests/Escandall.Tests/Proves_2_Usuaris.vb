@@ -90,7 +90,10 @@ Public Class Proves_2_Usuaris
         Usuari.Close()
         Igual(M_Forms.MSG(1), M_Automat.Missatges.Single, "concurrency message")
         Comprova(Not Usuari.IsDisposed AndAlso Usuari.Visible, "the form stays open")
+        Usuari.B_Refrescar.PerformClick()
+        Igual("Seu", Usuari.TXT_DESCRIPCIO_USU.Text, "Refrescar reads the other's change")
         Usuari.Close()
+        Comprova(Usuari.IsDisposed, "closes after Refrescar")
         Llista.Close()
     End Sub
 
