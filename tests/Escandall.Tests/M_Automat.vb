@@ -15,20 +15,11 @@ Module M_Automat
         Rellotge.Start()
     End Sub
 
-    ''' <summary>Lets the message loop run until Condicio holds, or 10 seconds.</summary>
-    Sub Esperar(ByVal Condicio As Func(Of Boolean))
-        Rellotge.Start()
-        Dim Fins As Date = Now.AddSeconds(10)
-        Do Until Condicio() OrElse Now > Fins
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        Loop
-    End Sub
-
     Sub Netejar()
         Respostes.Clear()
         Missatges.Clear()
         Resposta = DialogResult.OK
+        Rellotge.Start()
     End Sub
 
     Private Sub Rellotge_Tick(sender As Object, e As EventArgs) Handles Rellotge.Tick

@@ -6,6 +6,7 @@ Module M_Proves
 
     Function Main() As Integer
         Dim Passades As Integer, Fallades As Integer
+        M_Automat.Netejar()
         Dim Classes = GetType(M_Proves).Assembly.GetTypes().Where(Function(T) T.Name.StartsWith("Proves_")).OrderBy(Function(T) T.Name)
         For Each Classe As Type In Classes
             Dim Objecte As Object = Activator.CreateInstance(Classe)
@@ -42,6 +43,7 @@ Module M_Proves
     Function Consulta(ByVal SQL As String, ByVal ParamArray Valors() As Object) As Object
         Dim CMD As OleDbCommand = M_Connexio.BD.CreateCommand
         CMD.CommandText = SQL
+        CMD.Transaction = M_Connexio.TR
         For Each V In Valors
             CMD.Parameters.AddWithValue("@P", V)
         Next
