@@ -1,6 +1,5 @@
 ' Build step: writes a copy of a reference System.Data.dll whose System.Data.OleDb types are
 ' non-public, so that the compiler takes the Jet stand-in's types of that namespace instead.
-Imports Mono.Cecil
 
 Module Program
     Function Main(args As String()) As Integer

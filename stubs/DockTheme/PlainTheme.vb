@@ -3,8 +3,6 @@
 ' It keeps the library's own default factories (New DockPanel().Theme.Extender) and adds what they lack:
 ' a tab strip for panes, an auto-hide strip, the drag outline and the dock indicators. It draws with
 ' the colours of the DockPanelSkin it is given (the one the form designer builds).
-Imports System.Drawing.Drawing2D
-Imports WeifenLuo.WinFormsUI.Docking
 
 Public Class PlainTheme
     Inherits ThemeBase

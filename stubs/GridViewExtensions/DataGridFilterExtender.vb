@@ -1,10 +1,4 @@
 ' Stand-in for the GridViewExtensions grid-filter library: filter boxes above a DataGridView.
-Imports System.ComponentModel
-Imports System.Collections.Generic
-Imports System.Data
-Imports System.Windows.Forms
-Imports GridViewExtensions.GridFilterFactories
-Imports GridViewExtensions.GridFilters
 
 Namespace GridViewExtensions
 

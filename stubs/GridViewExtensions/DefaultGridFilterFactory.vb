@@ -1,5 +1,4 @@
 ' Stand-in for the GridViewExtensions grid-filter library: the factory that makes column filters.
-Imports GridViewExtensions.GridFilters
 
 Namespace GridViewExtensions.GridFilterFactories
 

@@ -1,5 +1,4 @@
 ' Stand-in for the GridViewExtensions grid-filter library: the text filter of one column.
-Imports System.Windows.Forms
 
 Namespace GridViewExtensions.GridFilters
 

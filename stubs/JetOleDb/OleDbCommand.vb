@@ -1,9 +1,5 @@
 ' Stand-in for the Jet OLE DB provider (Microsoft.Jet.OLEDB.4.0, a Windows host component):
 ' commands and positional "?" parameters, with the Jet SQL the program uses rewritten for SQLite.
-Imports System.Data.Common
-Imports System.Globalization
-Imports System.Text.RegularExpressions
-Imports Mono.Data.Sqlite
 
 Namespace System.Data.OleDb
 

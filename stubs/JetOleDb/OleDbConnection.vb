@@ -1,8 +1,5 @@
 ' Stand-in for the Jet OLE DB provider (Microsoft.Jet.OLEDB.4.0, a Windows host component):
 ' the connection of System.Data.OleDb over an SQLite file, through Mono.Data.Sqlite.
-Imports System.Data.Common
-Imports System.IO
-Imports Mono.Data.Sqlite
 
 Namespace System.Data.OleDb
 

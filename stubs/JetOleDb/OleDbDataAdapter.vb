@@ -1,7 +1,6 @@
 ' Stand-in for the Jet OLE DB provider (Microsoft.Jet.OLEDB.4.0, a Windows host component):
 ' the data adapter and command builder; the framework's DbDataAdapter and DbCommandBuilder do
 ' the filling, the updating and the optimistic-concurrency UPDATE.
-Imports System.Data.Common
 
 Namespace System.Data.OleDb
 

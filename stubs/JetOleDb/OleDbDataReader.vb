@@ -1,7 +1,5 @@
 ' Stand-in for the Jet OLE DB provider (Microsoft.Jet.OLEDB.4.0, a Windows host component):
 ' the data reader, holding the rows SQLite returned.
-Imports System.Data.Common
-Imports Mono.Data.Sqlite
 
 Namespace System.Data.OleDb
 

@@ -4,9 +4,6 @@
 ' A request without Authorization gets 401 with a Digest challenge (random nonce, qop="auth");
 ' one with Authorization gets 403. The connection is closed after each response. Each request is logged to stderr.
 ' Usage: mono LlicenciaServer.exe <port>
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Text
 
 Module M_Servidor
 
