@@ -146,7 +146,9 @@ Public Class PlainTheme
             Dim Want As Rectangle = Host.RectangleToClient(Client.RectangleToScreen(Active.Bounds))
             Dim Edge As Size = Client.Size - Client.ClientSize
             Dim R As New Rectangle(Want.X - Edge.Width \ 2, Want.Y - Edge.Height \ 2, Want.Width + Edge.Width, Want.Height + Edge.Height)
-            Host.Controls.SetChildIndex(Client, Host.Controls.GetChildIndex(DockPane.DockPanel))
+            ' Only when it is behind the panel: moved again when already in front, it would go back behind.
+            Dim Front As Integer = Host.Controls.GetChildIndex(DockPane.DockPanel)
+            If Host.Controls.GetChildIndex(Client) > Front Then Host.Controls.SetChildIndex(Client, Front)
             If Client.Dock = DockStyle.None AndAlso Client.Bounds = R Then Return
             Client.Dock = DockStyle.None
             Client.Bounds = R
