@@ -1,7 +1,7 @@
 ' Stands in for DockPanelSuite's theme packages (ThemeVS2005 and the like), which NuGet does not
 ' serve for DockPanelSuite 3.1.1: without a theme whose factories all work, no DockContent can be shown.
 ' It keeps the library's own default factories (New DockPanel().Theme.Extender) and adds what they lack:
-' a tab strip for panes, an auto-hide strip, the drag outline and the dock indicators. It draws with
+' a tab strip for panes, an auto-hide strip and window, the drag outline and the dock indicators. It draws with
 ' the colours of the DockPanelSkin it is given (the one the form designer builds).
 Imports System.Drawing.Drawing2D
 Imports WeifenLuo.WinFormsUI.Docking
@@ -13,7 +13,6 @@ Public Class PlainTheme
         Me.Skin = If(skin, New DockPanelSkin())
         Using Panel As New DockPanel()
             Dim Defaults As DockPanelExtender = Panel.Theme.Extender
-            Extender.AutoHideWindowFactory = Defaults.AutoHideWindowFactory
             Extender.WindowSplitterControlFactory = Defaults.WindowSplitterControlFactory
             Extender.DockWindowFactory = Defaults.DockWindowFactory
             Extender.DockPaneSplitterControlFactory = Defaults.DockPaneSplitterControlFactory
@@ -23,6 +22,7 @@ Public Class PlainTheme
         Dim F As New Factories(Me)
         Extender.DockPaneStripFactory = F
         Extender.AutoHideStripFactory = F
+        Extender.AutoHideWindowFactory = F
         Extender.PaneIndicatorFactory = F
         Extender.PanelIndicatorFactory = F
         Extender.DockOutlineFactory = F
@@ -39,7 +39,7 @@ Public Class PlainTheme
     Private Class Factories
         Implements DockPanelExtender.IDockPaneStripFactory, DockPanelExtender.IAutoHideStripFactory,
             DockPanelExtender.IPaneIndicatorFactory, DockPanelExtender.IPanelIndicatorFactory,
-            DockPanelExtender.IDockOutlineFactory
+            DockPanelExtender.IDockOutlineFactory, DockPanelExtender.IAutoHideWindowFactory
         Private ReadOnly Theme As PlainTheme
         Sub New(theme As PlainTheme)
             Me.Theme = theme
@@ -49,6 +49,9 @@ Public Class PlainTheme
         End Function
         Public Function CreateAutoHideStrip(panel As DockPanel) As AutoHideStripBase Implements DockPanelExtender.IAutoHideStripFactory.CreateAutoHideStrip
             Return New AutoHideStrip(panel, Theme.Skin.AutoHideStripSkin)
+        End Function
+        Public Function CreateAutoHideWindow(panel As DockPanel) As DockPanel.AutoHideWindowControl Implements DockPanelExtender.IAutoHideWindowFactory.CreateAutoHideWindow
+            Return New AutoHideWindow(panel)
         End Function
         Public Function CreatePaneIndicator(theme As ThemeBase) As DockPanel.IPaneIndicator Implements DockPanelExtender.IPaneIndicatorFactory.CreatePaneIndicator
             Return New Indicator(DockStyle.None)
@@ -179,6 +182,42 @@ Public Class PlainTheme
                 TextRenderer.DrawText(e.Graphics, Tabs(I).Content.DockHandler.TabText, Font, R, G.TextColor,
                     TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter Or TextFormatFlags.SingleLine)
             Next
+        End Sub
+    End Class
+
+    ' The window an auto-hidden pane slides out in. The library's default one leaves its panes unplaced
+    ' (1x1, so it slides out empty): the active pane fills it short of the splitter, which stands on the
+    ' side towards the documents; the other panes wait out of sight.
+    Private Class AutoHideWindow
+        Inherits DockPanel.AutoHideWindowControl
+
+        Sub New(panel As DockPanel)
+            MyBase.New(panel)
+        End Sub
+
+        Protected Overrides Sub OnLayout(levent As LayoutEventArgs)
+            Select Case DockState
+                Case DockState.DockLeftAutoHide
+                    Padding = New Padding(0, 0, 2, 0)
+                    m_splitter.Dock = DockStyle.Right
+                Case DockState.DockRightAutoHide
+                    Padding = New Padding(2, 0, 0, 0)
+                    m_splitter.Dock = DockStyle.Left
+                Case DockState.DockTopAutoHide
+                    Padding = New Padding(0, 0, 0, 2)
+                    m_splitter.Dock = DockStyle.Bottom
+                Case DockState.DockBottomAutoHide
+                    Padding = New Padding(0, 2, 0, 0)
+                    m_splitter.Dock = DockStyle.Top
+                Case Else
+                    Padding = Padding.Empty
+            End Select
+            Dim Shown As Rectangle = DisplayingRectangle
+            Dim Hidden As New Rectangle(-Shown.Width, Shown.Y, Shown.Width, Shown.Height)
+            For Each P As DockPane In Controls.OfType(Of DockPane)()
+                P.Bounds = If(P Is ActivePane, Shown, Hidden)
+            Next
+            MyBase.OnLayout(levent)
         End Sub
     End Class
 
