@@ -22,16 +22,18 @@ preparar_carpeta() {   # $1: working folder
 iniciar_servidor_llicencies() {
     mono "$ARREL/stubs/LlicenciaServer/bin/Debug/net48/LlicenciaServer.exe" "$PORT_LLICENCIES" 2>/dev/null &
     SERVIDOR=$!
-    trap 'kill $SERVIDOR 2>/dev/null; [ -n "$XVFB" ] && kill $XVFB 2>/dev/null' EXIT
+    trap 'ESTAT=$?; kill $SERVIDOR $XVFB 2>/dev/null; exit $ESTAT' EXIT
     export http_proxy="http://127.0.0.1:$PORT_LLICENCIES"
 }
 
 # A display: Xvfb when there is none.
 assegurar_pantalla() {
     if [ -z "$DISPLAY" ]; then
-        Xvfb :77 -screen 0 1280x800x24 >/dev/null 2>&1 &
+        local N=77
+        while [ -e /tmp/.X11-unix/X$N ]; do N=$((N + 1)); done
+        Xvfb :$N -screen 0 1280x800x24 >/dev/null 2>&1 &
         XVFB=$!
-        export DISPLAY=:77
+        export DISPLAY=:$N
         sleep 1
     fi
 }
