@@ -1,7 +1,7 @@
 #!/usr/bin/env bash
 # Shared by start.sh and test.sh: builds every part and lays out a working folder whose
-# c:/welnoria_escandall/ holds escandall.ini and the two databases, each made from its SQL when
-# missing. Mono (MONO_IOMAP=all) finds c:\welnoria_escandall\ below the working folder.
+# c:/welnoria_escandall/ holds escandall.ini (written with the new folder) and the two databases,
+# each made from its SQL when missing. Mono (MONO_IOMAP=all) finds c:\welnoria_escandall\ below the working folder.
 set -e
 ARREL="$(cd "$(dirname "${BASH_SOURCE[0]}")" && pwd)"
 PORT_LLICENCIES=${PORT_LLICENCIES:-18431}
@@ -12,8 +12,11 @@ construir() {
 
 preparar_carpeta() {   # $1: working folder
     local DADES="$1/c:/welnoria_escandall"
-    mkdir -p "$DADES"
-    [ -f "$DADES/escandall.ini" ] || printf 'c:\\welnoria_escandall\\escandall.mdb\r\n' > "$DADES/escandall.ini"
+    # The INI is written with the new folder only: without it the program comes up [OFFLINE].
+    if [ ! -d "$DADES" ]; then
+        mkdir -p "$DADES"
+        printf 'c:\\welnoria_escandall\\escandall.mdb\r\n' > "$DADES/escandall.ini"
+    fi
     [ -f "$DADES/escandall.mdb" ] || sqlite3 "$DADES/escandall.mdb" < "$ARREL/001_Escandall/data/escandall.sql"
     [ -f "$DADES/DadesLocals.mdb" ] || sqlite3 "$DADES/DadesLocals.mdb" < "$ARREL/001_Escandall/data/DadesLocals.sql"
 }
