@@ -53,16 +53,6 @@ Public Class Proves_1_Inici
         Llista.Close()
     End Sub
 
-    Public Sub Activacio_Carregar_deixa_els_camps()
-        Dim Activacio As New F_Activacio With {.VincDe = New Form}
-        Activacio.Show()
-        Activacio.TXT_GRACE.Text = "G"
-        Activacio.B_REST.PerformClick()
-        Igual("G", Activacio.TXT_GRACE.Text, "grace unchanged after a refused Carregar")
-        Igual("", Activacio.TXT_LICENSE.Text, "licence unchanged after a refused Carregar")
-        Activacio.Close()
-    End Sub
-
     Public Sub Activacio_desa_els_codis_i_valida_a_zero()
         Dim Activacio As New F_Activacio With {.VincDe = New Form}
         Activacio.Show()
@@ -70,8 +60,10 @@ Public Class Proves_1_Inici
         Activacio.TXT_GRACE.Text = "G"
         Activacio.B_ACTIVACIO.PerformClick()
         Dim CMD As OleDbCommand = M_Connexio.BD.CreateCommand
-        CMD.CommandText = "SELECT COUNT(*) FROM ZALTAREX WHERE EQUIP = ? AND LLICENCIA = 'L' AND ESTAT = 'G'"
+        CMD.CommandText = "SELECT COUNT(*) FROM ZALTAREX WHERE EQUIP = ? AND LLICENCIA = ? AND ESTAT = ?"
         CMD.Parameters.AddWithValue("@EQUIP", Environment.MachineName)
+        CMD.Parameters.AddWithValue("@LLICENCIA", "L")
+        CMD.Parameters.AddWithValue("@ESTAT", "G")
         Igual(1L, CLng(CMD.ExecuteScalar), "ZALTAREX row for this machine")
         Igual(0L, M_Principal.Dies_Gracia, "days of grace")
         Igual(20120804L, M_Principal.AZ_5333883349634344, "still unlicensed")

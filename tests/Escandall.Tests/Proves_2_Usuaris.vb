@@ -39,10 +39,12 @@ Public Class Proves_2_Usuaris
     Public Sub Filtre_And_restringeix_i_Off_ho_torna()
         Dim Llista = ObrirLlista()
         Dim Totes As Integer = Llista.G_1.Rows.Count
-        Invoca(Llista, "Filtratge", "And")
-        Caixa(Llista, "CODI_USU").Text = "0000"
+        Invoca(Llista, "Filtratge", "Or")
         Caixa(Llista, "DESCRIPCIO_USU").Text = "prova"
-        Igual(1, Llista.G_1.Rows.Count, "rows with both filters")
+        Caixa(Llista, "DESCRIPCIO_PER").Text = "Administradors"
+        Igual(2, Llista.G_1.Rows.Count, "rows with either filter")
+        Invoca(Llista, "Filtratge", "And")
+        Igual(0, Llista.G_1.Rows.Count, "rows with both filters")
         Invoca(Llista, "Filtratge", "Off")
         Igual(Totes, Llista.G_1.Rows.Count, "rows after Off")
         Llista.Close()
@@ -53,7 +55,7 @@ Public Class Proves_2_Usuaris
         Llista.B_Nou.PerformClick()
         Dim Usuari = Principal.MdiChildren.OfType(Of Usuaris.F_Usuari).Last
         Igual("0000000002", Usuari.TXT_CODI_USU.Text, "new user's code")
-        Igual(1L, CLng(Consulta("SELECT COUNT(*) FROM USUARIS WHERE CODI_USU = '0000000002'")), "user stored")
+        Igual(1L, CLng(Consulta("SELECT COUNT(*) FROM USUARIS WHERE CODI_USU = ?", "0000000002")), "user stored")
         Usuari.Close()
         Llista.Close()
     End Sub
@@ -64,10 +66,10 @@ Public Class Proves_2_Usuaris
         Seleccionar(Llista, "ADMIN")
         Llista.B_Esborrar.PerformClick()
         Igual("No es pot esborrar l'usuari ADMIN ni l'usuari actual.", M_Automat.Missatges.Last, "ADMIN refused")
-        Igual(1L, CLng(Consulta("SELECT COUNT(*) FROM USUARIS WHERE CODI_USU = 'ADMIN'")), "ADMIN kept")
+        Igual(1L, CLng(Consulta("SELECT COUNT(*) FROM USUARIS WHERE CODI_USU = ?", "ADMIN")), "ADMIN kept")
         Seleccionar(Llista, "0000000002")
         Llista.B_Esborrar.PerformClick()
-        Igual(0L, CLng(Consulta("SELECT COUNT(*) FROM USUARIS WHERE CODI_USU = '0000000002'")), "other user deleted")
+        Igual(0L, CLng(Consulta("SELECT COUNT(*) FROM USUARIS WHERE CODI_USU = ?", "0000000002")), "other user deleted")
         Llista.Close()
     End Sub
 
@@ -77,7 +79,7 @@ Public Class Proves_2_Usuaris
         Usuari.TXT_DESCRIPCIO_USU.Text = "Usuari canviat"
         Usuari.TXT_DESCRIPCIO_USU.DataBindings("Text").WriteValue()
         Usuari.Close()
-        Igual("Usuari canviat", Consulta("SELECT DESCRIPCIO_USU FROM USUARIS WHERE CODI_USU = '0000000001'"), "saved name")
+        Igual("Usuari canviat", Consulta("SELECT DESCRIPCIO_USU FROM USUARIS WHERE CODI_USU = ?", "0000000001"), "saved name")
         Llista.Close()
     End Sub
 
@@ -86,7 +88,7 @@ Public Class Proves_2_Usuaris
         Dim Usuari = ObrirUsuari(Llista, "0000000001")
         Usuari.TXT_DESCRIPCIO_USU.Text = "Meu"
         Usuari.TXT_DESCRIPCIO_USU.DataBindings("Text").WriteValue()
-        Consulta("UPDATE USUARIS SET DESCRIPCIO_USU = 'Seu' WHERE CODI_USU = '0000000001'")
+        Consulta("UPDATE USUARIS SET DESCRIPCIO_USU = ? WHERE CODI_USU = ?", "Seu", "0000000001")
         Usuari.Close()
         Igual(M_Forms.MSG(1), M_Automat.Missatges.Single, "concurrency message")
         Comprova(Not Usuari.IsDisposed AndAlso Usuari.Visible, "the form stays open")

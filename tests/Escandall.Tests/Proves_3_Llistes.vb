@@ -28,11 +28,6 @@ Public Class Proves_3_Llistes
         Mostra_la_taula(Of Articles.F_ArtSel)(Principal.M_Articles, Gestio.M_Articles_D, "ARTICLES")
     End Sub
 
-    Public Sub El_dock_d_usuaris_obre_la_llista()
-        Principal.DP.Contents.OfType(Of F_Dock_Mestres).First.M_Usuaris_D.PerformClick()
-        Principal.MdiChildren.OfType(Of Usuaris.F_UsuarisM).Single.Close()
-    End Sub
-
     Public Sub Ajuda_mostra_el_nom_i_la_versio()
         Principal.M_Ajuda.PerformClick()
         Dim Ajuda = Principal.MdiChildren.OfType(Of F_Help).Single

@@ -10,7 +10,7 @@ Public Class Proves_4_Idioma_i_Usuari
         Comprova(Principal.M_Castella.Checked AndAlso Not Principal.M_Catala.Checked AndAlso Not Principal.M_Angles.Checked, "only Castellà checked")
         Igual("Usuarios", Principal.M_Usuaris.Text, "main window's caption")
         Igual("Salir", Llista.B_Sortir.Text, "open form's caption")
-        Igual(1, CInt(Consulta("SELECT IDIOMA_USU FROM USUARIS WHERE CODI_USU = 'ADMIN'")), "language stored")
+        Igual(1, CInt(Consulta("SELECT IDIOMA_USU FROM USUARIS WHERE CODI_USU = ?", "ADMIN")), "language stored")
         Principal.M_Catala.PerformClick()
         Igual("Usuaris", Principal.M_Usuaris.Text, "back in Català")
     End Sub

@@ -18,7 +18,7 @@ Public Class Proves_6_MelviTor
     Public Sub Nou_Codi_forat_taula_buida_i_taula_desconeguda()
         DinsTransaccio(
             Sub()
-                Consulta("INSERT INTO PERFILS (CODI_PER) VALUES ('0000000004')")
+                Consulta("INSERT INTO PERFILS (CODI_PER) VALUES (?)", "0000000004")
                 Igual("0000000003", M_Comuns.Nou_Codi("PERFILS"), "first gap")
                 Consulta("DELETE FROM ARTICLES")
                 Igual("0000000001", M_Comuns.Nou_Codi("ARTICLES"), "empty table")
@@ -43,7 +43,7 @@ Public Class Proves_6_MelviTor
                 Next
                 Igual("0003", M_BD.Forat("UNITATS_MESURA", "CODI_UM", 4), "gap, padded")
                 Igual("0005", M_BD.Nou_Codi_String_Ultim("UNITATS_MESURA", "CODI_UM", 4), "after the maximum, padded")
-                Consulta("INSERT INTO UNITATS_MESURA (CODI_UM) VALUES ('1233')")
+                Consulta("INSERT INTO UNITATS_MESURA (CODI_UM) VALUES (?)", "1233")
                 Igual("234", M_BD.Nou_Codi_String_Ultim("UNITATS_MESURA", "CODI_UM", 3), "truncated on the left")
             End Sub)
     End Sub

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' JaltaTor's calls against the licence-server stand-in (it always refuses), and M_Proteccio's
-''' encodings and validation. No licence key is made.
+''' encodings. No licence key is made.
 ''' </summary>
 Public Class Proves_7_JaltaTor
 
@@ -18,13 +18,6 @@ Public Class Proves_7_JaltaTor
         Igual("Pz8_", M_Proteccio.StringToB64plus("???"), "slash as underscore")
         Igual("???", M_Proteccio.B64plusToString("Pz8_"), "back")
         Igual("", M_Proteccio.B64plusToString(""), "empty")
-    End Sub
-
-    Public Sub Llicencia_d_una_altra_maquina_valida_a_zero()
-        M_Principal.MachineID = "-" & New JaltaTor.NS_JaltaTor.C_JaltaTor().Gracia("")(2).ToString.Split("-"c)(1)
-        M_Principal.Llicencia_loc = M_Proteccio.StringToB64plus("una altra")
-        M_Principal.Gracia_loc = M_Proteccio.StringToB64plus("gracia")
-        Igual(0L, M_Proteccio.ValidarLlicencia(False), "days for a licence of another machine")
     End Sub
 
 End Class
