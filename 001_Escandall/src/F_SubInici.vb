@@ -143,7 +143,8 @@ Partial Friend Class F_SubInici
                     End If
 
                     If AZ_5333883349634344 = 20120804 Then
-                        Dim Activacio As New F_Activacio With {.VincDe = Me}
+                        Dim Activacio As New F_Activacio
+                        Activacio.VincDe = Me
                         Activacio.ShowDialog()
                     End If
                     Me.Close()

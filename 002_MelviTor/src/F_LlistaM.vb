@@ -1,9 +1,9 @@
 ''' <summary>
 ''' What the masters' list forms share: the rows of one table in a read-only grid, Refrescar and
 ''' Sortir, the texts of the form from TEXTS, and the permission of its area behind the licence.
-''' Each list form gives its SQL and the permission that governs it.
+''' Each list form sets its SQL in its New and returns the permission that governs it from Permis.
 ''' </summary>
-Public Class F_LlistaM
+Public MustInherit Class F_LlistaM
     Implements M_Interfaces.IForms, M_Interfaces.IForms_TT
 
     Public MyCaller As Form = Nothing
@@ -11,15 +11,9 @@ Public Class F_LlistaM
 
     Private DA As New OleDb.OleDbDataAdapter
     Private DT As New DataTable
-    Private ReadOnly SQL As String
-    Private ReadOnly Permis As Func(Of String)
+    Protected SQL As String
 
-    Public Sub New(ByVal Nom As String, ByVal SQL As String, ByVal Permis As Func(Of String))
-        InitializeComponent()
-        Me.Name = Nom
-        Me.SQL = SQL
-        Me.Permis = Permis
-    End Sub
+    Protected MustOverride Function Permis() As String
 
     Private Sub F_LlistaM_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Cursor = Cursors.WaitCursor
@@ -30,10 +24,6 @@ Public Class F_LlistaM
         M_Forms.Carregar_Form(Me, TT)
         ControlToolTip = TT
         Me.Cursor = Cursors.Default
-    End Sub
-
-    Private Sub F_LlistaM_Activated(sender As Object, e As EventArgs) Handles Me.Activated
-        M_Forms.Carregar_Missatges(Me)
     End Sub
 
     Private Sub F_LlistaM_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing

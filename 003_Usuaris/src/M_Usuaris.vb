@@ -6,9 +6,8 @@ Public Module M_Usuaris
     Public Function Crear_Usuari() As DataRow
         Dim Codi As String = M_Comuns.Nou_Codi("USUARIS")
         Dim CMD As OleDbCommand = M_Connexio.BD.CreateCommand
-        CMD.CommandText = "INSERT INTO USUARIS (CODI_USU, IDIOMA_USU) VALUES (?, ?)"
+        CMD.CommandText = "INSERT INTO USUARIS (CODI_USU) VALUES (?)"
         CMD.Parameters.AddWithValue("@CODI_USU", Codi)
-        CMD.Parameters.AddWithValue("@IDIOMA_USU", M_Permisos.U_IDIOMA)
         CMD.ExecuteNonQuery()
 
         Dim DT As New DataTable

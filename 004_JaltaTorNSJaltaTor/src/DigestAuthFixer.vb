@@ -10,8 +10,12 @@
 ''' <remarks></remarks>
 Public Class DigestAuthFixer
 
-    Private ReadOnly _user As String
-    Private ReadOnly _password As String
+    Private _user As String
+    Private _password As String
+
+    'Petició que es fa: GET de la data del servidor, o POST de la llicència amb els seus camps com a cos (Nothing: sense cos)
+    Private _GET As Boolean
+    Private _Camps() As String
 
     ''' <param name="host">Domini del servidor (les URL de les peticions ja arriben senceres)</param>
     Public Sub New(ByVal host As String, ByVal user As String, ByVal password As String)
@@ -25,14 +29,10 @@ Public Class DigestAuthFixer
     ''' </summary>
     Public Function GrabResponse_Llicencia(ByVal url As String, ByVal codi_aplicacio As String, ByVal llicencia As String, ByVal clau As String, ByVal equip As String, ByVal gracia As String, ByVal EnviarCamps As Boolean) As String
 
-        Return GrabResponse(url, Sub(HttpReq)
-                                     C_JaltaTor.POST_Request(HttpReq)
-                                     If EnviarCamps Then
-                                         C_JaltaTor.POST_Llicencia(HttpReq, codi_aplicacio, llicencia, clau, equip, gracia)
-                                     Else
-                                         HttpReq.ContentLength = 0
-                                     End If
-                                 End Sub)
+        _GET = False
+        _Camps = Nothing
+        If EnviarCamps Then _Camps = New String() {codi_aplicacio, llicencia, clau, equip, gracia}
+        Return GrabResponse(url)
 
     End Function 'GrabResponse_Llicencia
 
@@ -41,15 +41,16 @@ Public Class DigestAuthFixer
     ''' </summary>
     Public Function GrabResponse_DataServer(ByVal url As String) As String
 
-        Return GrabResponse(url, Sub(HttpReq) C_JaltaTor.GET_Request(HttpReq, 3))
+        _GET = True
+        Return GrabResponse(url)
 
     End Function 'GrabResponse_DataServer
 
-    Private Function GrabResponse(ByVal url As String, ByVal Preparar As Action(Of System.Net.HttpWebRequest)) As String
+    Private Function GrabResponse(ByVal url As String) As String
 
         Dim HttpUri As New Uri(url)
         Dim Repte As String = Nothing
-        Dim Primera As System.Net.HttpWebRequest = Crear(HttpUri, Preparar, Nothing)
+        Dim Primera As System.Net.HttpWebRequest = Crear(HttpUri, Nothing)
 
         'Primer intent, sense Authorization
         Try
@@ -63,26 +64,37 @@ Public Class DigestAuthFixer
         End Try
 
         'Segon intent, amb la resposta al repte Digest (un altre 401 llança l'excepció)
-        Return Llegir(Crear(HttpUri, Preparar, Autoritzacio(Repte, Primera.Method, HttpUri)))
+        Return Llegir(Crear(HttpUri, Autoritzacio(Repte, Primera.Method, HttpUri)))
 
     End Function 'GrabResponse
 
-    Private Shared Function Crear(ByVal HttpUri As Uri, ByVal Preparar As Action(Of System.Net.HttpWebRequest), ByVal Authorization As String) As System.Net.HttpWebRequest
+    Private Function Crear(ByVal HttpUri As Uri, ByVal Authorization As String) As System.Net.HttpWebRequest
 
         Dim HttpReq As System.Net.HttpWebRequest = CType(System.Net.WebRequest.Create(HttpUri), System.Net.HttpWebRequest)
         If Authorization IsNot Nothing Then HttpReq.Headers.Add("Authorization", Authorization)
-        Preparar(HttpReq)                                       'Després de posar capçaleres: pot escriure el cos
+        'Després de posar capçaleres: pot escriure el cos
+        If _GET Then
+            C_JaltaTor.GET_Request(HttpReq, 3)
+        Else
+            C_JaltaTor.POST_Request(HttpReq)
+            If _Camps Is Nothing Then
+                HttpReq.ContentLength = 0
+            Else
+                C_JaltaTor.POST_Llicencia(HttpReq, _Camps(0), _Camps(1), _Camps(2), _Camps(3), _Camps(4))
+            End If
+        End If
         Return HttpReq
 
     End Function 'Crear
 
     Private Shared Function Llegir(ByVal HttpReq As System.Net.HttpWebRequest) As String
 
-        Using HttpResp As System.Net.WebResponse = HttpReq.GetResponse()
-            Using reader As New IO.StreamReader(HttpResp.GetResponseStream)
-                Return reader.ReadToEnd()
-            End Using
-        End Using
+        Dim HttpResp As System.Net.WebResponse = HttpReq.GetResponse()
+        Dim reader As New IO.StreamReader(HttpResp.GetResponseStream)
+        Dim Cos As String = reader.ReadToEnd()
+        reader.Close()
+        HttpResp.Close()
+        Return Cos
 
     End Function 'Llegir
 
@@ -98,11 +110,12 @@ Public Class DigestAuthFixer
         Dim digestUri As String = HttpUri.PathAndQuery
 
         If qop IsNot Nothing Then
-            If Array.Exists(qop.Split(","c), Function(q) q.Trim().Equals("auth", StringComparison.OrdinalIgnoreCase)) Then
-                qop = "auth"
-            Else
-                Throw New System.Net.WebException("Digest: qop no suportat (" & qop & ")")
-            End If
+            Dim Auth As Boolean = False
+            For Each q As String In qop.Split(","c)
+                If q.Trim().Equals("auth", StringComparison.OrdinalIgnoreCase) Then Auth = True
+            Next
+            If Not Auth Then Throw New System.Net.WebException("Digest: qop no suportat (" & qop & ")")
+            qop = "auth"
         End If
 
         Dim HA1 As String = MD5Hex(_user & ":" & realm & ":" & _password)
@@ -131,16 +144,16 @@ Public Class DigestAuthFixer
         Dim M As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(Repte, _
             "[\s,]" & Nom & "\s*=\s*(?:""([^""]*)""|([^\s,]+))", Text.RegularExpressions.RegexOptions.IgnoreCase)
         If Not M.Success Then Return Nothing
-        Return If(M.Groups(1).Success, M.Groups(1).Value, M.Groups(2).Value)
+        Return IIf(M.Groups(1).Success, M.Groups(1).Value, M.Groups(2).Value)
 
     End Function 'Parametre
 
     Private Shared Function MD5Hex(ByVal Cadena As String) As String
 
-        Using Md5 As System.Security.Cryptography.MD5 = System.Security.Cryptography.MD5.Create()
-            Dim Hash() As Byte = Md5.ComputeHash(System.Text.Encoding.UTF8.GetBytes(Cadena))
-            Return BitConverter.ToString(Hash).Replace("-", "").ToLowerInvariant()
-        End Using
+        Dim Md5 As System.Security.Cryptography.MD5 = System.Security.Cryptography.MD5.Create()
+        Dim Hash() As Byte = Md5.ComputeHash(System.Text.Encoding.UTF8.GetBytes(Cadena))
+        Md5.Clear()
+        Return BitConverter.ToString(Hash).Replace("-", "").ToLowerInvariant()
 
     End Function 'MD5Hex
 

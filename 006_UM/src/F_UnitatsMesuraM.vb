@@ -2,9 +2,14 @@
 ''' List of the units of measure.
 ''' </summary>
 Public Class F_UnitatsMesuraM
-    Inherits F_LlistaM
+    Inherits MelviTor.F_LlistaM
 
     Public Sub New()
-        MyBase.New("F_UnitatsMesuraM", M_BD.CUnitats_Mesura_CMB, Function() M_Permisos.P_UM)
+        Me.Name = "F_UnitatsMesuraM"
+        Me.SQL = MelviTor.M_BD.CUnitats_Mesura_CMB
     End Sub
+
+    Protected Overrides Function Permis() As String
+        Return MelviTor.M_Permisos.P_UM
+    End Function
 End Class

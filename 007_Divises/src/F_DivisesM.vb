@@ -2,9 +2,14 @@
 ''' List of the currencies.
 ''' </summary>
 Public Class F_DivisesM
-    Inherits F_LlistaM
+    Inherits MelviTor.F_LlistaM
 
     Public Sub New()
-        MyBase.New("F_DivisesM", M_BD.CDivises_CMB, Function() M_Permisos.P_Divises)
+        Me.Name = "F_DivisesM"
+        Me.SQL = MelviTor.M_BD.CDivises_CMB
     End Sub
+
+    Protected Overrides Function Permis() As String
+        Return MelviTor.M_Permisos.P_Divises
+    End Function
 End Class

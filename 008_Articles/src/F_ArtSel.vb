@@ -2,9 +2,14 @@
 ''' List of the articles to choose from.
 ''' </summary>
 Public Class F_ArtSel
-    Inherits F_LlistaM
+    Inherits MelviTor.F_LlistaM
 
     Public Sub New()
-        MyBase.New("F_ArtSel", "SELECT * FROM ARTICLES ORDER BY CODI_ART", Function() M_Permisos.P_Articles)
+        Me.Name = "F_ArtSel"
+        Me.SQL = "SELECT * FROM ARTICLES ORDER BY CODI_ART"
     End Sub
+
+    Protected Overrides Function Permis() As String
+        Return MelviTor.M_Permisos.P_Articles
+    End Function
 End Class

@@ -2,9 +2,14 @@
 ''' List of the articles' properties.
 ''' </summary>
 Public Class F_PropietatsM
-    Inherits F_LlistaM
+    Inherits MelviTor.F_LlistaM
 
     Public Sub New()
-        MyBase.New("F_PropietatsM", M_BD.CPropietats_CMB, Function() M_Permisos.P_Articles)
+        Me.Name = "F_PropietatsM"
+        Me.SQL = MelviTor.M_BD.CPropietats_CMB
     End Sub
+
+    Protected Overrides Function Permis() As String
+        Return MelviTor.M_Permisos.P_Articles
+    End Function
 End Class

@@ -9,13 +9,15 @@ Module Program
         End If
         Dim resolver As New DefaultAssemblyResolver()
         resolver.AddSearchDirectory(IO.Path.GetDirectoryName(IO.Path.GetFullPath(args(0))))
-        Using assembly = AssemblyDefinition.ReadAssembly(args(0), New ReaderParameters With {.AssemblyResolver = resolver})
-            For Each t As TypeDefinition In assembly.MainModule.Types
-                If t.Namespace = "System.Data.OleDb" Then t.IsPublic = False
-            Next
-            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(IO.Path.GetFullPath(args(1))))
-            assembly.Write(args(1))
-        End Using
+        Dim parameters As New ReaderParameters()
+        parameters.AssemblyResolver = resolver
+        Dim assembly As AssemblyDefinition = AssemblyDefinition.ReadAssembly(args(0), parameters)
+        For Each t As TypeDefinition In assembly.MainModule.Types
+            If t.Namespace = "System.Data.OleDb" Then t.IsPublic = False
+        Next
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(IO.Path.GetFullPath(args(1))))
+        assembly.Write(args(1))
+        assembly.Dispose()
         Return 0
     End Function
 End Module

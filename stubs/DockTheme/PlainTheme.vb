@@ -1,44 +1,44 @@
 ' Stands in for DockPanelSuite's theme packages (ThemeVS2005 and the like), which NuGet does not
 ' serve for DockPanelSuite 3.1.1: without a theme whose factories all work, no DockContent can be shown.
 ' It keeps the library's own default factories (New DockPanel().Theme.Extender) and adds what they lack:
-' a tab strip for panes, an auto-hide strip and window, the drag outline and the dock indicators. It draws with
-' the colours of the DockPanelSkin it is given (the one the form designer builds).
+' a tab strip for panes, an auto-hide strip and a window for the left auto-hide side. Under Mono the library
+' turns end-user docking off, so no drag shows an indicator or an outline. It draws with the colours of the
+' DockPanelSkin it is given (the one the form designer builds).
 
 Public Class PlainTheme
     Inherits ThemeBase
 
     Public Sub New(Optional skin As DockPanelSkin = Nothing)
-        Me.Skin = If(skin, New DockPanelSkin())
-        Using Panel As New DockPanel()
-            Dim Defaults As DockPanelExtender = Panel.Theme.Extender
-            Extender.WindowSplitterControlFactory = Defaults.WindowSplitterControlFactory
-            Extender.DockWindowFactory = Defaults.DockWindowFactory
-            Extender.DockPaneSplitterControlFactory = Defaults.DockPaneSplitterControlFactory
-            Extender.DockPaneCaptionFactory = Defaults.DockPaneCaptionFactory
-            Extender.DockIndicatorFactory = Defaults.DockIndicatorFactory
-        End Using
+        Me.Skin = IIf(skin Is Nothing, New DockPanelSkin(), skin)
+        Dim Panel As New DockPanel()
+        Dim Defaults As DockPanelExtender = Panel.Theme.Extender
+        Extender.WindowSplitterControlFactory = Defaults.WindowSplitterControlFactory
+        Extender.DockWindowFactory = Defaults.DockWindowFactory
+        Extender.DockPaneSplitterControlFactory = Defaults.DockPaneSplitterControlFactory
+        Extender.DockPaneCaptionFactory = Defaults.DockPaneCaptionFactory
+        Extender.DockIndicatorFactory = Defaults.DockIndicatorFactory
+        Extender.PaneIndicatorFactory = Defaults.PaneIndicatorFactory
+        Extender.PanelIndicatorFactory = Defaults.PanelIndicatorFactory
+        Extender.DockOutlineFactory = Defaults.DockOutlineFactory
+        Panel.Dispose()
         Dim F As New Factories(Me)
         Extender.DockPaneStripFactory = F
         Extender.AutoHideStripFactory = F
         Extender.AutoHideWindowFactory = F
-        Extender.PaneIndicatorFactory = F
-        Extender.PanelIndicatorFactory = F
-        Extender.DockOutlineFactory = F
     End Sub
 
     ' Fills a rectangle with a skin gradient.
     Friend Shared Sub Fill(g As Graphics, r As Rectangle, grad As DockPanelGradient)
         If r.Width <= 0 OrElse r.Height <= 0 Then Return
-        Using B As New LinearGradientBrush(r, grad.StartColor, grad.EndColor, grad.LinearGradientMode)
-            g.FillRectangle(B, r)
-        End Using
+        Dim B As New LinearGradientBrush(r, grad.StartColor, grad.EndColor, grad.LinearGradientMode)
+        g.FillRectangle(B, r)
+        B.Dispose()
     End Sub
 
     Private Class Factories
         Implements DockPanelExtender.IDockPaneStripFactory, DockPanelExtender.IAutoHideStripFactory,
-            DockPanelExtender.IPaneIndicatorFactory, DockPanelExtender.IPanelIndicatorFactory,
-            DockPanelExtender.IDockOutlineFactory, DockPanelExtender.IAutoHideWindowFactory
-        Private ReadOnly Theme As PlainTheme
+            DockPanelExtender.IAutoHideWindowFactory
+        Private Theme As PlainTheme
         Sub New(theme As PlainTheme)
             Me.Theme = theme
         End Sub
@@ -51,21 +51,12 @@ Public Class PlainTheme
         Public Function CreateAutoHideWindow(panel As DockPanel) As DockPanel.AutoHideWindowControl Implements DockPanelExtender.IAutoHideWindowFactory.CreateAutoHideWindow
             Return New AutoHideWindow(panel)
         End Function
-        Public Function CreatePaneIndicator(theme As ThemeBase) As DockPanel.IPaneIndicator Implements DockPanelExtender.IPaneIndicatorFactory.CreatePaneIndicator
-            Return New Indicator(DockStyle.None)
-        End Function
-        Public Function CreatePanelIndicator(style As DockStyle, theme As ThemeBase) As DockPanel.IPanelIndicator Implements DockPanelExtender.IPanelIndicatorFactory.CreatePanelIndicator
-            Return New Indicator(style)
-        End Function
-        Public Function CreateDockOutline() As DockOutlineBase Implements DockPanelExtender.IDockOutlineFactory.CreateDockOutline
-            Return New Outline()
-        End Function
     End Class
 
     ' The tabs of a pane: documents get a tab per content, tool windows only when they share a pane.
     Private Class PaneStrip
         Inherits DockPaneStripBase
-        Private ReadOnly Skin As DockPaneStripSkin
+        Private Skin As DockPaneStripSkin
 
         Sub New(pane As DockPane, skin As DockPaneStripSkin)
             MyBase.New(pane)
@@ -76,7 +67,7 @@ Public Class PlainTheme
 
         Private ReadOnly Property Colours As DockPaneStripGradient
             Get
-                Return If(Appearance = DockPane.AppearanceStyle.Document, Skin.DocumentGradient, CType(Skin.ToolWindowGradient, DockPaneStripGradient))
+                Return IIf(Appearance = DockPane.AppearanceStyle.Document, Skin.DocumentGradient, Skin.ToolWindowGradient)
             End Get
         End Property
 
@@ -111,17 +102,8 @@ Public Class PlainTheme
         End Sub
 
         Public Overrides Function GetOutline(index As Integer) As GraphicsPath
-            Dim P As New GraphicsPath()
-            P.AddRectangle(RectangleToScreen(TabRectangle(index)))
-            P.AddRectangle(DockPane.RectangleToScreen(DockPane.ClientRectangle))
-            Return P
+            Return New GraphicsPath()
         End Function
-
-        Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
-            MyBase.OnMouseDown(e)
-            Dim I As Integer = HitTest(e.Location)
-            If e.Button = MouseButtons.Left AndAlso I >= 0 AndAlso DockPane.ActiveContent IsNot Tabs(I).Content Then DockPane.ActiveContent = Tabs(I).Content
-        End Sub
 
         Protected Overrides Sub OnRefreshChanges()
             Invalidate()
@@ -173,7 +155,7 @@ Public Class PlainTheme
             Fill(e.Graphics, ClientRectangle, Colours.DockStripGradient)
             For I As Integer = 0 To Tabs.Count - 1
                 Dim Active As Boolean = Tabs(I).Content Is DockPane.ActiveContent
-                Dim G As TabGradient = If(Active, Colours.ActiveTabGradient, Colours.InactiveTabGradient)
+                Dim G As TabGradient = IIf(Active, Colours.ActiveTabGradient, Colours.InactiveTabGradient)
                 Dim R As Rectangle = TabRectangle(I)
                 Fill(e.Graphics, R, G)
                 e.Graphics.DrawRectangle(SystemPens.ControlDark, R.X, R.Y, R.Width - 1, R.Height)
@@ -183,9 +165,9 @@ Public Class PlainTheme
         End Sub
     End Class
 
-    ' The window an auto-hidden pane slides out in. The library's default one leaves its panes unplaced
-    ' (1x1, so it slides out empty): the active pane fills it short of the splitter, which stands on the
-    ' side towards the documents; the other panes wait out of sight.
+    ' The window an auto-hidden pane slides out in, on the left side (the docks' only one). The library's
+    ' default one leaves its panes unplaced (1x1, so it slides out empty): the active pane fills it short
+    ' of the splitter, which stands on its right; the other panes wait out of sight.
     Private Class AutoHideWindow
         Inherits DockPanel.AutoHideWindowControl
 
@@ -194,26 +176,12 @@ Public Class PlainTheme
         End Sub
 
         Protected Overrides Sub OnLayout(levent As LayoutEventArgs)
-            Select Case DockState
-                Case DockState.DockLeftAutoHide
-                    Padding = New Padding(0, 0, 2, 0)
-                    m_splitter.Dock = DockStyle.Right
-                Case DockState.DockRightAutoHide
-                    Padding = New Padding(2, 0, 0, 0)
-                    m_splitter.Dock = DockStyle.Left
-                Case DockState.DockTopAutoHide
-                    Padding = New Padding(0, 0, 0, 2)
-                    m_splitter.Dock = DockStyle.Bottom
-                Case DockState.DockBottomAutoHide
-                    Padding = New Padding(0, 2, 0, 0)
-                    m_splitter.Dock = DockStyle.Top
-                Case Else
-                    Padding = Padding.Empty
-            End Select
+            Padding = New Padding(0, 0, 2, 0)
+            m_splitter.Dock = DockStyle.Right
             Dim Shown As Rectangle = DisplayingRectangle
             Dim Hidden As New Rectangle(-Shown.Width, Shown.Y, Shown.Width, Shown.Height)
             For Each P As DockPane In Controls.OfType(Of DockPane)()
-                P.Bounds = If(P Is ActivePane, Shown, Hidden)
+                P.Bounds = IIf(P Is ActivePane, Shown, Hidden)
             Next
             MyBase.OnLayout(levent)
         End Sub
@@ -223,8 +191,8 @@ Public Class PlainTheme
     ' when its tab is clicked (or hovered).
     Private Class AutoHideStrip
         Inherits AutoHideStripBase
-        Private ReadOnly Skin As AutoHideStripSkin
-        Private Shared ReadOnly Sides As DockState() = {DockState.DockLeftAutoHide, DockState.DockRightAutoHide, DockState.DockTopAutoHide, DockState.DockBottomAutoHide}
+        Private Skin As AutoHideStripSkin
+        Private Shared Sides As DockState() = {DockState.DockLeftAutoHide, DockState.DockRightAutoHide, DockState.DockTopAutoHide, DockState.DockBottomAutoHide}
 
         Sub New(panel As DockPanel, skin As AutoHideStripSkin)
             MyBase.New(panel)
@@ -243,11 +211,11 @@ Public Class PlainTheme
             For Each Side As DockState In Sides
                 Dim Strip As Rectangle = GetTabStripRectangle(Side)
                 Dim Vertical As Boolean = Side = DockState.DockLeftAutoHide OrElse Side = DockState.DockRightAutoHide
-                Dim Pos As Integer = If(Vertical, Strip.Top, Strip.Left) + 2
+                Dim Pos As Integer = IIf(Vertical, Strip.Top, Strip.Left) + 2
                 For Each P As Pane In GetPanes(Side)
                     For Each T As Tab In P.AutoHideTabs
                         Dim L As Integer = TextRenderer.MeasureText(T.Content.DockHandler.TabText, Font).Width + 12
-                        Dim R As Rectangle = If(Vertical, New Rectangle(Strip.Left, Pos, Strip.Width, L), New Rectangle(Pos, Strip.Top, L, Strip.Height))
+                        Dim R As Rectangle = IIf(Vertical, New Rectangle(Strip.Left, Pos, Strip.Width, L), New Rectangle(Pos, Strip.Top, L, Strip.Height))
                         Result.Add(Tuple.Create(T, R, Vertical))
                         Pos += L + 2
                     Next
@@ -279,187 +247,23 @@ Public Class PlainTheme
             For Each Side As DockState In Sides
                 Fill(e.Graphics, GetTabStripRectangle(Side), Skin.DockStripGradient)
             Next
-            Using Text As New SolidBrush(Skin.TabGradient.TextColor), Centred As New StringFormat()
-                Centred.Alignment = StringAlignment.Center
-                Centred.LineAlignment = StringAlignment.Center
-                For Each T In TabLayout()
-                    Dim R As Rectangle = T.Item2
-                    Fill(e.Graphics, R, Skin.TabGradient)
-                    e.Graphics.DrawRectangle(SystemPens.ControlDark, R.X, R.Y, R.Width - 1, R.Height - 1)
-                    ' Text runs along the tab: turned a quarter round on the left and right edges.
-                    Dim Saved As GraphicsState = e.Graphics.Save()
-                    e.Graphics.TranslateTransform(R.X + R.Width / 2.0F, R.Y + R.Height / 2.0F)
-                    If T.Item3 Then e.Graphics.RotateTransform(90)
-                    e.Graphics.DrawString(T.Item1.Content.DockHandler.TabText, Font, Text, 0, 0, Centred)
-                    e.Graphics.Restore(Saved)
-                Next
-            End Using
-        End Sub
-    End Class
-
-    ' A dock indicator shown while a window is dragged: Style None is the pane's cross of five
-    ' squares (left, top, centre, right, bottom); any other style is one square at an edge of the panel.
-    Private Class Indicator
-        Inherits Control
-        Implements DockPanel.IPaneIndicator, DockPanel.IPanelIndicator, DockPanel.IHitTest
-        Private Const Cell As Integer = 28
-        Private ReadOnly Style As DockStyle
-        Private m_Status As DockStyle = DockStyle.None
-
-        Sub New(style As DockStyle)
-            Me.Style = style
-            Size = If(style = DockStyle.None, New Size(3 * Cell, 3 * Cell), New Size(Cell, Cell))
-            If style = DockStyle.None Then Region = New Region(Cross())
-            SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.UserPaint, True)
-        End Sub
-
-        Private Function Squares() As Dictionary(Of DockStyle, Rectangle)
-            Dim D As New Dictionary(Of DockStyle, Rectangle)
-            If Style <> DockStyle.None Then
-                D.Add(Style, New Rectangle(0, 0, Cell, Cell))
-            Else
-                D.Add(DockStyle.Top, New Rectangle(Cell, 0, Cell, Cell))
-                D.Add(DockStyle.Left, New Rectangle(0, Cell, Cell, Cell))
-                D.Add(DockStyle.Fill, New Rectangle(Cell, Cell, Cell, Cell))
-                D.Add(DockStyle.Right, New Rectangle(2 * Cell, Cell, Cell, Cell))
-                D.Add(DockStyle.Bottom, New Rectangle(Cell, 2 * Cell, Cell, Cell))
-            End If
-            Return D
-        End Function
-
-        Private Function Cross() As GraphicsPath
-            Dim P As New GraphicsPath()
-            For Each R As Rectangle In Squares().Values
-                P.AddRectangle(R)
+            Dim Text As New SolidBrush(Skin.TabGradient.TextColor)
+            Dim Centred As New StringFormat()
+            Centred.Alignment = StringAlignment.Center
+            Centred.LineAlignment = StringAlignment.Center
+            For Each T In TabLayout()
+                Dim R As Rectangle = T.Item2
+                Fill(e.Graphics, R, Skin.TabGradient)
+                e.Graphics.DrawRectangle(SystemPens.ControlDark, R.X, R.Y, R.Width - 1, R.Height - 1)
+                ' Text runs along the tab: turned a quarter round on the left and right edges.
+                Dim Saved As GraphicsState = e.Graphics.Save()
+                e.Graphics.TranslateTransform(R.X + R.Width / 2.0F, R.Y + R.Height / 2.0F)
+                If T.Item3 Then e.Graphics.RotateTransform(90)
+                e.Graphics.DrawString(T.Item1.Content.DockHandler.TabText, Font, Text, 0, 0, Centred)
+                e.Graphics.Restore(Saved)
             Next
-            Return P
-        End Function
-
-        Public Function HitTest(pt As Point) As DockStyle Implements DockPanel.IHitTest.HitTest
-            If Not Visible Then Return DockStyle.None
-            Dim Local As Point = PointToClient(pt)
-            For Each S In Squares()
-                If S.Value.Contains(Local) Then Return S.Key
-            Next
-            Return DockStyle.None
-        End Function
-
-        Public Property Status As DockStyle Implements DockPanel.IHitTest.Status
-            Get
-                Return m_Status
-            End Get
-            Set(value As DockStyle)
-                m_Status = value
-                Invalidate()
-            End Set
-        End Property
-
-        Protected Overrides Sub OnPaint(e As PaintEventArgs)
-            For Each S In Squares()
-                Dim R As Rectangle = S.Value
-                e.Graphics.FillRectangle(If(S.Key = m_Status, SystemBrushes.Highlight, SystemBrushes.Control), R)
-                e.Graphics.DrawRectangle(SystemPens.ControlDarkDark, R.X, R.Y, R.Width - 1, R.Height - 1)
-                ' A bar on the side the window would take (the whole inner square for Fill).
-                Dim Inner As Rectangle = Rectangle.Inflate(R, -6, -6)
-                Select Case S.Key
-                    Case DockStyle.Left : Inner.Width = 6
-                    Case DockStyle.Right : Inner.X = Inner.Right - 6 : Inner.Width = 6
-                    Case DockStyle.Top : Inner.Height = 6
-                    Case DockStyle.Bottom : Inner.Y = Inner.Bottom - 6 : Inner.Height = 6
-                End Select
-                e.Graphics.FillRectangle(SystemBrushes.ActiveCaption, Inner)
-            Next
-        End Sub
-
-        Private Property P_Location As Point Implements DockPanel.IPaneIndicator.Location, DockPanel.IPanelIndicator.Location
-            Get
-                Return Location
-            End Get
-            Set(value As Point)
-                Location = value
-            End Set
-        End Property
-        Private Property P_Visible As Boolean Implements DockPanel.IPaneIndicator.Visible, DockPanel.IPanelIndicator.Visible
-            Get
-                Return Visible
-            End Get
-            Set(value As Boolean)
-                Visible = value
-            End Set
-        End Property
-        Private ReadOnly Property P_Left As Integer Implements DockPanel.IPaneIndicator.Left
-            Get
-                Return Left
-            End Get
-        End Property
-        Private ReadOnly Property P_Top As Integer Implements DockPanel.IPaneIndicator.Top
-            Get
-                Return Top
-            End Get
-        End Property
-        Private ReadOnly Property P_Right As Integer Implements DockPanel.IPaneIndicator.Right
-            Get
-                Return Right
-            End Get
-        End Property
-        Private ReadOnly Property P_Bottom As Integer Implements DockPanel.IPaneIndicator.Bottom
-            Get
-                Return Bottom
-            End Get
-        End Property
-        Private ReadOnly Property P_ClientRectangle As Rectangle Implements DockPanel.IPaneIndicator.ClientRectangle
-            Get
-                Return ClientRectangle
-            End Get
-        End Property
-        Private ReadOnly Property P_Bounds As Rectangle Implements DockPanel.IPanelIndicator.Bounds
-            Get
-                Return Bounds
-            End Get
-        End Property
-        Private ReadOnly Property P_Width As Integer Implements DockPanel.IPaneIndicator.Width, DockPanel.IPanelIndicator.Width
-            Get
-                Return Width
-            End Get
-        End Property
-        Private ReadOnly Property P_Height As Integer Implements DockPanel.IPaneIndicator.Height, DockPanel.IPanelIndicator.Height
-            Get
-                Return Height
-            End Get
-        End Property
-        Private ReadOnly Property P_DisplayingGraphicsPath As GraphicsPath Implements DockPanel.IPaneIndicator.DisplayingGraphicsPath
-            Get
-                Return Cross()
-            End Get
-        End Property
-    End Class
-
-    ' The outline of where a dragged window would go: a translucent borderless form over that place.
-    Private Class Outline
-        Inherits DockOutlineBase
-        Private ReadOnly Shape As New Form With {.FormBorderStyle = FormBorderStyle.None, .ShowInTaskbar = False,
-            .StartPosition = FormStartPosition.Manual, .BackColor = SystemColors.Highlight, .Opacity = 0.4}
-
-        Protected Overrides Sub OnShow()
-            Dim R As Rectangle
-            If DockTo Is Nothing Then
-                R = FloatWindowBounds
-            Else
-                R = DockTo.RectangleToScreen(DockTo.ClientRectangle)
-                Dim Part As Integer = If(TypeOf DockTo Is DockPanel AndAlso Not FlagFullEdge, 4, 2)
-                Select Case Dock
-                    Case DockStyle.Left : R.Width \= Part
-                    Case DockStyle.Right : R.X = R.Right - R.Width \ Part : R.Width \= Part
-                    Case DockStyle.Top : R.Height \= Part
-                    Case DockStyle.Bottom : R.Y = R.Bottom - R.Height \ Part : R.Height \= Part
-                End Select
-            End If
-            Shape.Bounds = R
-            If Not Shape.Visible Then Shape.Show()
-        End Sub
-
-        Protected Overrides Sub OnClose()
-            Shape.Hide()
+            Text.Dispose()
+            Centred.Dispose()
         End Sub
     End Class
 End Class

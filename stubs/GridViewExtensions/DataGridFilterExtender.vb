@@ -26,13 +26,10 @@ Namespace GridViewExtensions
         Private _operator As LogicalOperators = LogicalOperators.And
         Private _factory As New DefaultGridFilterFactory()
         ' Filters by data column name, so they (and their text) survive columns being regenerated.
-        Private ReadOnly _filters As New Dictionary(Of String, TextGridFilter)
+        Private _filters As New Dictionary(Of String, TextGridFilter)
         Private _initializing As Boolean
         Private _busy As Boolean
         Private _shift As Integer ' how far the grid has been moved down for the boxes
-
-        Public Sub New()
-        End Sub
 
         Public Sub New(container As IContainer)
             If container IsNot Nothing Then container.Add(Me)
@@ -75,7 +72,7 @@ Namespace GridViewExtensions
                 Return _factory
             End Get
             Set(value As DefaultGridFilterFactory)
-                _factory = If(value, New DefaultGridFilterFactory())
+                _factory = IIf(value Is Nothing, New DefaultGridFilterFactory(), value)
                 RemoveFilters() ' new factory: new filters
                 Refresh()
                 ApplyFilters()
@@ -192,10 +189,11 @@ Namespace GridViewExtensions
                 _grid.SetBounds(_grid.Left, _grid.Top + h, _grid.Width, Math.Max(0, _grid.Height - h))
             End If
             Dim border As Integer = (_grid.Width - _grid.ClientSize.Width) \ 2
-            Dim top As Integer = If(_shift > 0, _grid.Top - h, _grid.Top + border)
+            Dim top As Integer = IIf(_shift > 0, _grid.Top - h, _grid.Top + border)
             For Each col As DataGridViewColumn In _grid.Columns
                 Dim f As TextGridFilter = _filters(ColumnKey(col))
-                Dim r As Drawing.Rectangle = If(col.Visible, _grid.GetColumnDisplayRectangle(col.Index, False), Drawing.Rectangle.Empty)
+                Dim r As Drawing.Rectangle = Drawing.Rectangle.Empty
+                If col.Visible Then r = _grid.GetColumnDisplayRectangle(col.Index, False)
                 If r.Width > 0 Then
                     If f.TextBox.Parent IsNot parent Then parent.Controls.Add(f.TextBox)
                     f.TextBox.SetBounds(_grid.Left + border + r.X, top, r.Width, h)
@@ -232,10 +230,10 @@ Namespace GridViewExtensions
                     If cond <> "" Then parts.Add("(" & cond & ")")
                 End If
             Next
-            Dim expr As String = String.Join(If(_operator = LogicalOperators.Or, " OR ", " AND "), parts)
+            Dim expr As String = String.Join(CStr(IIf(_operator = LogicalOperators.Or, " OR ", " AND ")), parts)
             Dim source As Object = _grid.DataSource
             If TypeOf source Is BindingSource Then
-                DirectCast(source, BindingSource).Filter = If(expr = "", Nothing, expr)
+                DirectCast(source, BindingSource).Filter = IIf(expr = "", Nothing, expr)
             ElseIf TypeOf source Is DataView Then
                 DirectCast(source, DataView).RowFilter = expr
             ElseIf TypeOf source Is DataTable Then
@@ -252,7 +250,7 @@ Namespace GridViewExtensions
         End Function
 
         Private Shared Function ColumnKey(col As DataGridViewColumn) As String
-            Return If(String.IsNullOrEmpty(col.DataPropertyName), col.Name, col.DataPropertyName)
+            Return IIf(String.IsNullOrEmpty(col.DataPropertyName), col.Name, col.DataPropertyName)
         End Function
 
         Private Sub RemoveFilter(key As String)

@@ -23,7 +23,7 @@ Namespace GridViewExtensions.GridFilterFactories
                 filter = New TextGridFilter()
             End If
             filter.ColumnName = columnName
-            filter.DataType = If(dataType, GetType(String))
+            filter.DataType = IIf(dataType Is Nothing, GetType(String), dataType)
             Return filter
         End Function
 

@@ -5,7 +5,7 @@ Namespace GridViewExtensions.GridFilters
     ''' <summary>A TextBox whose text becomes a LIKE '%text%' condition on one column.</summary>
     Public Class TextGridFilter
 
-        Private ReadOnly _textBox As New TextBox()
+        Private _textBox As New TextBox()
 
         ''' <summary>The data column the condition is written for.</summary>
         Friend Property ColumnName As String = ""
@@ -13,14 +13,14 @@ Namespace GridViewExtensions.GridFilters
         ''' <summary>The column's data type; non-string columns are converted to text first.</summary>
         Friend Property DataType As Type = GetType(String)
 
-        Public ReadOnly Property TextBox As TextBox
+        Friend ReadOnly Property TextBox As TextBox
             Get
                 Return _textBox
             End Get
         End Property
 
         ''' <summary>The row-filter condition for the box's text, or "" when the box is empty.</summary>
-        Public Function GetFilter() As String
+        Friend Function GetFilter() As String
             Dim text As String = _textBox.Text
             If String.IsNullOrEmpty(text) Then Return ""
             Dim column As String = "[" & ColumnName.Replace("\", "\\").Replace("]", "\]") & "]"

@@ -6,7 +6,7 @@ Namespace System.Data.OleDb
     Public Class OleDbCommand
         Inherits DbCommand
 
-        Private ReadOnly _Parameters As New OleDbParameterCollection
+        Private _Parameters As New OleDbParameterCollection
 
         Public Overrides Property CommandText As String = ""
         Public Overrides Property CommandTimeout As Integer = 30
@@ -57,16 +57,20 @@ Namespace System.Data.OleDb
         End Sub
 
         Public Overrides Function ExecuteNonQuery() As Integer
-            Using C As SqliteCommand = ComandaSqlite()
+            Dim C As SqliteCommand = ComandaSqlite()
+            Try
                 Return C.ExecuteNonQuery()
-            End Using
+            Finally
+                C.Dispose()
+            End Try
         End Function
 
         Public Overrides Function ExecuteScalar() As Object
-            Using R As OleDbDataReader = ExecuteReader()
-                If R.Read Then Return R.GetValue(0)
-                Return Nothing
-            End Using
+            Dim R As OleDbDataReader = ExecuteReader()
+            Dim Valor As Object = Nothing
+            If R.Read Then Valor = R.GetValue(0)
+            R.Close()
+            Return Valor
         End Function
 
         Public Shadows Function ExecuteReader() As OleDbDataReader
@@ -79,9 +83,15 @@ Namespace System.Data.OleDb
         ''' </summary>
         Public Shadows Function ExecuteReader(behavior As CommandBehavior) As OleDbDataReader
             Dim DR As OleDbDataReader
-            Using C As SqliteCommand = ComandaSqlite(), R As SqliteDataReader = C.ExecuteReader(behavior And Not CommandBehavior.CloseConnection)
+            Dim C As SqliteCommand = ComandaSqlite()
+            Dim R As SqliteDataReader = Nothing
+            Try
+                R = C.ExecuteReader(behavior And Not CommandBehavior.CloseConnection)
                 DR = New OleDbDataReader(R, behavior)
-            End Using
+            Finally
+                If R IsNot Nothing Then R.Close()
+                C.Dispose()
+            End Try
             If (behavior And CommandBehavior.CloseConnection) <> 0 Then Connection.Close()
             Return DR
         End Function
@@ -102,7 +112,9 @@ Namespace System.Data.OleDb
             C.CommandTimeout = CommandTimeout
             If Transaction IsNot Nothing Then C.Transaction = Transaction.Tx
             For I As Integer = 0 To N - 1
-                C.Parameters.AddWithValue("@p" & I, JetSQL.Valor(If(I < _Parameters.Llista.Count, _Parameters.Llista(I).Value, Nothing)))
+                Dim Valor As Object = Nothing
+                If I < _Parameters.Llista.Count Then Valor = _Parameters.Llista(I).Value
+                C.Parameters.AddWithValue("@p" & I, JetSQL.Valor(Valor))
             Next
             Return C
         End Function
@@ -111,14 +123,6 @@ Namespace System.Data.OleDb
 
     Public Class OleDbParameter
         Inherits DbParameter
-
-        Public Sub New()
-        End Sub
-
-        Public Sub New(name As String, value As Object)
-            ParameterName = name
-            Me.Value = value
-        End Sub
 
         Public Overrides Property DbType As DbType = DbType.Object
         Public Overrides Property Direction As ParameterDirection = ParameterDirection.Input
@@ -139,10 +143,12 @@ Namespace System.Data.OleDb
     Public Class OleDbParameterCollection
         Inherits DbParameterCollection
 
-        Friend ReadOnly Llista As New List(Of OleDbParameter)
+        Friend Llista As New List(Of OleDbParameter)
 
         Public Function AddWithValue(parameterName As String, value As Object) As OleDbParameter
-            Dim P As New OleDbParameter(parameterName, value)
+            Dim P As New OleDbParameter
+            P.ParameterName = parameterName
+            P.Value = value
             Llista.Add(P)
             Return P
         End Function
@@ -185,7 +191,10 @@ Namespace System.Data.OleDb
             Return Llista.IndexOf(TryCast(value, OleDbParameter))
         End Function
         Public Overrides Function IndexOf(parameterName As String) As Integer
-            Return Llista.FindIndex(Function(P) String.Equals(P.ParameterName, parameterName, StringComparison.OrdinalIgnoreCase))
+            For I As Integer = 0 To Llista.Count - 1
+                If String.Equals(Llista(I).ParameterName, parameterName, StringComparison.OrdinalIgnoreCase) Then Return I
+            Next
+            Return -1
         End Function
         Public Overrides Sub Insert(index As Integer, value As Object)
             Llista.Insert(index, CType(value, OleDbParameter))
@@ -220,9 +229,9 @@ Namespace System.Data.OleDb
     Friend Module JetSQL
 
         ' Outside string literals: "?" placeholders, #MM-dd-yyyy# dates and the words True/False.
-        Private ReadOnly Peces As New Regex("('[^']*'|""[^""]*"")|(\?)|#(\d{1,2})[-/](\d{1,2})[-/](\d{4})#|\b(TRUE|FALSE)\b", RegexOptions.IgnoreCase)
-        Private ReadOnly SelectTop As New Regex("^\s*SELECT\s+TOP\s+(\d+)\s", RegexOptions.IgnoreCase)
-        Private ReadOnly DeleteTot As New Regex("^\s*DELETE\s+\*\s+FROM\s", RegexOptions.IgnoreCase)
+        Private Peces As New Regex("('[^']*'|""[^""]*"")|(\?)|#(\d{1,2})[-/](\d{1,2})[-/](\d{4})#|\b(TRUE|FALSE)\b", RegexOptions.IgnoreCase)
+        Private SelectTop As New Regex("^\s*SELECT\s+TOP\s+(\d+)\s", RegexOptions.IgnoreCase)
+        Private DeleteTot As New Regex("^\s*DELETE\s+\*\s+FROM\s", RegexOptions.IgnoreCase)
 
         ''' <summary>
         ''' SELECT TOP n becomes LIMIT n, DELETE * FROM becomes DELETE FROM, #02-03-2024# becomes
@@ -237,20 +246,24 @@ Namespace System.Data.OleDb
                 SQL = "SELECT " & SQL.Substring(M.Length)
             End If
             SQL = DeleteTot.Replace(SQL, "DELETE FROM ")
-            Dim K As Integer = 0
-            SQL = Peces.Replace(SQL,
-                Function(P As Match) As String
-                    If P.Groups(1).Success Then Return P.Value
-                    If P.Groups(2).Success Then
-                        K += 1
-                        Return "@p" & (K - 1)
-                    End If
-                    If P.Groups(6).Success Then Return If(P.Groups(6).Value.ToUpper = "TRUE", "-1", "0")
-                    Return "'" & P.Groups(5).Value & "-" & P.Groups(3).Value.PadLeft(2, "0"c) & "-" & P.Groups(4).Value.PadLeft(2, "0"c) & "'"
-                End Function)
+            K = 0
+            SQL = Peces.Replace(SQL, AddressOf Peca)
             N = K
             If Limit <> "" Then SQL = SQL.TrimEnd.TrimEnd(";"c) & Limit
             Return SQL
+        End Function
+
+        ' Placeholders numbered so far in the SQL Traduir is rewriting.
+        Private K As Integer
+
+        Private Function Peca(P As Match) As String
+            If P.Groups(1).Success Then Return P.Value
+            If P.Groups(2).Success Then
+                K += 1
+                Return "@p" & (K - 1)
+            End If
+            If P.Groups(6).Success Then Return IIf(P.Groups(6).Value.ToUpper = "TRUE", "-1", "0")
+            Return "'" & P.Groups(5).Value & "-" & P.Groups(3).Value.PadLeft(2, "0"c) & "-" & P.Groups(4).Value.PadLeft(2, "0"c) & "'"
         End Function
 
         ''' <summary>
@@ -259,10 +272,10 @@ Namespace System.Data.OleDb
         ''' </summary>
         Friend Function Valor(V As Object) As Object
             If V Is Nothing Then Return DBNull.Value
-            If TypeOf V Is Boolean Then Return If(CBool(V), -1, 0)
+            If TypeOf V Is Boolean Then Return IIf(CBool(V), -1, 0)
             If TypeOf V Is Date Then
                 Dim D As Date = CDate(V)
-                Return D.ToString(If(D.TimeOfDay = TimeSpan.Zero, "yyyy-MM-dd", "yyyy-MM-dd HH:mm:ss"), CultureInfo.InvariantCulture)
+                Return D.ToString(CStr(IIf(D.TimeOfDay = TimeSpan.Zero, "yyyy-MM-dd", "yyyy-MM-dd HH:mm:ss")), CultureInfo.InvariantCulture)
             End If
             Return V
         End Function

@@ -23,10 +23,11 @@ Namespace System.Data.OleDb
         ''' </summary>
         Public Overrides ReadOnly Property DataSource As String
             Get
-                Dim CS As New DbConnectionStringBuilder With {.ConnectionString = ConnectionString}
+                Dim CS As New DbConnectionStringBuilder
+                CS.ConnectionString = ConnectionString
                 Dim Ruta As Object = ""
                 CS.TryGetValue("Data Source", Ruta)
-                Return CStr(If(Ruta, "")).Replace("\"c, "/"c)
+                Return CStr(IIf(Ruta Is Nothing, "", Ruta)).Replace("\"c, "/"c)
             End Get
         End Property
 
@@ -81,7 +82,9 @@ Namespace System.Data.OleDb
         End Function
 
         Public Shadows Function CreateCommand() As OleDbCommand
-            Return New OleDbCommand With {.Connection = Me}
+            Dim CMD As New OleDbCommand
+            CMD.Connection = Me
+            Return CMD
         End Function
 
         Protected Overrides Function CreateDbCommand() As DbCommand
@@ -93,8 +96,8 @@ Namespace System.Data.OleDb
     Public Class OleDbTransaction
         Inherits DbTransaction
 
-        Private ReadOnly _Connection As OleDbConnection
-        Friend ReadOnly Tx As SqliteTransaction
+        Private _Connection As OleDbConnection
+        Friend Tx As SqliteTransaction
 
         Friend Sub New(Connection As OleDbConnection, Tx As SqliteTransaction)
             _Connection = Connection
@@ -154,7 +157,7 @@ Namespace System.Data.OleDb
     Friend Class F_ISNUMERIC
         Inherits SqliteFunction
         Public Overrides Function Invoke(args() As Object) As Object
-            Return If(Not IsDBNull(args(0)) AndAlso IsNumeric(args(0)), -1, 0)
+            Return IIf(Not IsDBNull(args(0)) AndAlso IsNumeric(args(0)), -1, 0)
         End Function
     End Class
 

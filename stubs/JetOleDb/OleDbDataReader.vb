@@ -6,11 +6,11 @@ Namespace System.Data.OleDb
     Public Class OleDbDataReader
         Inherits DbDataReader
 
-        Private ReadOnly Noms As String()
-        Private ReadOnly Tipus As Type()
-        Private ReadOnly Esquema As DataTable
-        Private ReadOnly Files As New List(Of Object())
-        Private ReadOnly Afectats As Integer
+        Private Noms As String()
+        Private Tipus As Type()
+        Private Esquema As DataTable
+        Private Files As New List(Of Object())
+        Private Afectats As Integer
         Private Fila As Integer = -1
         Private Tancat As Boolean
 
@@ -101,9 +101,10 @@ Namespace System.Data.OleDb
         ''' Names match in any letter case, as in Jet.
         ''' </summary>
         Public Overrides Function GetOrdinal(name As String) As Integer
-            Dim ix As Integer = Array.FindIndex(Noms, Function(X) String.Equals(X, name, StringComparison.OrdinalIgnoreCase))
-            If ix < 0 Then Throw New IndexOutOfRangeException(name)
-            Return ix
+            For ix As Integer = 0 To Noms.Length - 1
+                If String.Equals(Noms(ix), name, StringComparison.OrdinalIgnoreCase) Then Return ix
+            Next
+            Throw New IndexOutOfRangeException(name)
         End Function
 
         Public Overrides Function GetDataTypeName(ordinal As Integer) As String

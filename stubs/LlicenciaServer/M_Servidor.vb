@@ -20,13 +20,13 @@ Module M_Servidor
         Console.WriteLine("LlicenciaServer listening on 127.0.0.1:" & Port & " (always refuses)")
 
         While True
-            Using Client As TcpClient = Escolta.AcceptTcpClient()
-                Try
-                    Atendre(Client)
-                Catch ex As Exception
-                    Console.Error.WriteLine("error: " & ex.Message)
-                End Try
-            End Using
+            Dim Client As TcpClient = Escolta.AcceptTcpClient()
+            Try
+                Atendre(Client)
+            Catch ex As Exception
+                Console.Error.WriteLine("error: " & ex.Message)
+            End Try
+            Client.Close()
         End While
 
     End Sub
@@ -77,7 +77,7 @@ Module M_Servidor
             Llegits += N
         End While
 
-        Console.Error.WriteLine(Linies(0) & " | Authorization: " & If(Autoritzacio, "(none)") & " | body: " & Encoding.UTF8.GetString(Cos, 0, Llegits))
+        Console.Error.WriteLine(Linies(0) & " | Authorization: " & IIf(Autoritzacio Is Nothing, "(none)", Autoritzacio) & " | body: " & Encoding.UTF8.GetString(Cos, 0, Llegits))
 
         Dim Resposta As String
         If Autoritzacio Is Nothing Then

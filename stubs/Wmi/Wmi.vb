@@ -7,7 +7,7 @@
 Namespace System.Management
 
     Public Class PropertyData
-        Private ReadOnly _value As Object
+        Private _value As Object
         Friend Sub New(ByVal value As Object)
             _value = value
         End Sub
@@ -19,7 +19,7 @@ Namespace System.Management
     End Class
 
     Public Class PropertyDataCollection
-        Private ReadOnly _valors As Collections.Generic.Dictionary(Of String, Object)
+        Private _valors As Collections.Generic.Dictionary(Of String, Object)
         Friend Sub New(ByVal valors As Collections.Generic.Dictionary(Of String, Object))
             _valors = valors
         End Sub
@@ -31,7 +31,7 @@ Namespace System.Management
         End Property
     End Class
 
-    Public Class ManagementException
+    Friend Class ManagementException
         Inherits SystemException
         Public Sub New(ByVal message As String)
             MyBase.New(message)
@@ -39,7 +39,7 @@ Namespace System.Management
     End Class
 
     Public Class ManagementObject
-        Private ReadOnly _valors As New Collections.Generic.Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+        Private _valors As New Collections.Generic.Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
 
         ''' <summary>path: "win32_logicaldisk.deviceid=""C:""" (the root filesystem) or the class name "Win32_Processor"</summary>
         Public Sub New(ByVal path As String)
@@ -71,7 +71,7 @@ Namespace System.Management
 
     Public Class ManagementObjectCollection
         Implements Collections.Generic.IEnumerable(Of ManagementObject)
-        Private ReadOnly _objectes As Collections.Generic.List(Of ManagementObject)
+        Private _objectes As Collections.Generic.List(Of ManagementObject)
         Friend Sub New(ByVal objectes As Collections.Generic.List(Of ManagementObject))
             _objectes = objectes
         End Sub
@@ -84,13 +84,15 @@ Namespace System.Management
     End Class
 
     Public Class ManagementClass
-        Private ReadOnly _classe As String
+        Private _classe As String
         Public Sub New(ByVal path As String)
             _classe = path
         End Sub
         ''' <summary>One instance: this machine's processor (or disk)</summary>
         Public Function GetInstances() As ManagementObjectCollection
-            Return New ManagementObjectCollection(New Collections.Generic.List(Of ManagementObject) From {New ManagementObject(_classe)})
+            Dim Objectes As New Collections.Generic.List(Of ManagementObject)
+            Objectes.Add(New ManagementObject(_classe))
+            Return New ManagementObjectCollection(Objectes)
         End Function
     End Class
 
@@ -148,10 +150,10 @@ Namespace System.Management
             For Each C As Collections.Generic.KeyValuePair(Of String, String) In Camps
                 If Not C.Key.Contains("MHz") AndAlso Not C.Key.ToLowerInvariant().Contains("bogomips") Then Estables.Append(C.Key & "=" & C.Value & ";")
             Next
-            Using Md5 As Security.Cryptography.MD5 = Security.Cryptography.MD5.Create()
-                Dim Hash() As Byte = Md5.ComputeHash(Text.Encoding.UTF8.GetBytes(Estables.ToString()))
-                Return BitConverter.ToString(Hash, 0, 8).Replace("-", "")
-            End Using
+            Dim Md5 As Security.Cryptography.MD5 = Security.Cryptography.MD5.Create()
+            Dim Hash() As Byte = Md5.ComputeHash(Text.Encoding.UTF8.GetBytes(Estables.ToString()))
+            Md5.Clear()
+            Return BitConverter.ToString(Hash, 0, 8).Replace("-", "")
         End Function
 
     End Module
