@@ -13,10 +13,6 @@ Public Class DigestAuthFixer
     Private _user As String
     Private _password As String
 
-    'Petició que es fa: GET de la data del servidor, o POST de la llicència amb els seus camps com a cos (Nothing: sense cos)
-    Private _GET As Boolean
-    Private _Camps() As String
-
     ''' <param name="host">Domini del servidor (les URL de les peticions ja arriben senceres)</param>
     Public Sub New(ByVal host As String, ByVal user As String, ByVal password As String)
         _user = user
@@ -29,10 +25,9 @@ Public Class DigestAuthFixer
     ''' </summary>
     Public Function GrabResponse_Llicencia(ByVal url As String, ByVal codi_aplicacio As String, ByVal llicencia As String, ByVal clau As String, ByVal equip As String, ByVal gracia As String, ByVal EnviarCamps As Boolean) As String
 
-        _GET = False
-        _Camps = Nothing
-        If EnviarCamps Then _Camps = New String() {codi_aplicacio, llicencia, clau, equip, gracia}
-        Return GrabResponse(url)
+        Dim Camps() As String = Nothing
+        If EnviarCamps Then Camps = New String() {codi_aplicacio, llicencia, clau, equip, gracia}
+        Return GrabResponse(url, "POST", Camps)
 
     End Function 'GrabResponse_Llicencia
 
@@ -41,16 +36,16 @@ Public Class DigestAuthFixer
     ''' </summary>
     Public Function GrabResponse_DataServer(ByVal url As String) As String
 
-        _GET = True
-        Return GrabResponse(url)
+        Return GrabResponse(url, "GET", Nothing)
 
     End Function 'GrabResponse_DataServer
 
-    Private Function GrabResponse(ByVal url As String) As String
+    ''' <param name="Camps">Camps de la llicència per al cos del POST (Nothing: sense cos)</param>
+    Private Function GrabResponse(ByVal url As String, ByVal Metode As String, ByVal Camps() As String) As String
 
         Dim HttpUri As New Uri(url)
         Dim Repte As String = Nothing
-        Dim Primera As System.Net.HttpWebRequest = Crear(HttpUri, Nothing)
+        Dim Primera As System.Net.HttpWebRequest = Crear(HttpUri, Metode, Camps, Nothing)
 
         'Primer intent, sense Authorization
         Try
@@ -64,23 +59,23 @@ Public Class DigestAuthFixer
         End Try
 
         'Segon intent, amb la resposta al repte Digest (un altre 401 llança l'excepció)
-        Return Llegir(Crear(HttpUri, Autoritzacio(Repte, Primera.Method, HttpUri)))
+        Return Llegir(Crear(HttpUri, Metode, Camps, Autoritzacio(Repte, Metode, HttpUri)))
 
     End Function 'GrabResponse
 
-    Private Function Crear(ByVal HttpUri As Uri, ByVal Authorization As String) As System.Net.HttpWebRequest
+    Private Shared Function Crear(ByVal HttpUri As Uri, ByVal Metode As String, ByVal Camps() As String, ByVal Authorization As String) As System.Net.HttpWebRequest
 
         Dim HttpReq As System.Net.HttpWebRequest = CType(System.Net.WebRequest.Create(HttpUri), System.Net.HttpWebRequest)
         If Authorization IsNot Nothing Then HttpReq.Headers.Add("Authorization", Authorization)
         'Després de posar capçaleres: pot escriure el cos
-        If _GET Then
+        If Metode = "GET" Then
             C_JaltaTor.GET_Request(HttpReq, 3)
         Else
             C_JaltaTor.POST_Request(HttpReq)
-            If _Camps Is Nothing Then
+            If Camps Is Nothing Then
                 HttpReq.ContentLength = 0
             Else
-                C_JaltaTor.POST_Llicencia(HttpReq, _Camps(0), _Camps(1), _Camps(2), _Camps(3), _Camps(4))
+                C_JaltaTor.POST_Llicencia(HttpReq, Camps(0), Camps(1), Camps(2), Camps(3), Camps(4))
             End If
         End If
         Return HttpReq
