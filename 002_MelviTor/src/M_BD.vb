@@ -130,12 +130,17 @@ Public Module M_BD
         COM.Parameters.AddWithValue("@QUIN", If(QUIN, ""))
         If TR IsNot Nothing Then COM.Transaction = TR
         RD = COM.ExecuteReader
-        If RD.Read Then
-            Return RD.Item("VALOR_CFG")
-        Else
-            ' A parameter with no row in CONFIG reads as an empty string.
-            Return ""
-        End If
+        Try
+            If RD.Read Then
+                Return RD.Item("VALOR_CFG")
+            Else
+                ' A parameter with no row in CONFIG reads as an empty string.
+                Return ""
+            End If
+        Finally
+            RD.Close()
+            COM.Dispose()
+        End Try
     End Function
 
 
@@ -152,11 +157,16 @@ Public Module M_BD
         COM.CommandText = SQL
         If TR IsNot Nothing Then COM.Transaction = TR
         RD = COM.ExecuteReader
-        While RD.Read
-            ' Dictionary.Add throws ArgumentException if CONFIG holds the same PARAMETRE_CFG
-            ' twice.
-            Diccionari.Add(RD.Item("PARAMETRE_CFG"), RD.Item("VALOR_CFG"))
-        End While
+        Try
+            While RD.Read
+                ' Dictionary.Add throws ArgumentException if CONFIG holds the same PARAMETRE_CFG
+                ' twice.
+                Diccionari.Add(RD.Item("PARAMETRE_CFG"), RD.Item("VALOR_CFG"))
+            End While
+        Finally
+            RD.Close()
+            COM.Dispose()
+        End Try
         Return Diccionari
     End Function
 

@@ -98,7 +98,8 @@ Public Module M_Class
                 End If
             Else
                 If Me.SelectionLength = 0 Then
-                    strFindStr = Me.Text & e.KeyChar
+                    ' The typed character goes in at the caret.
+                    strFindStr = Me.Text.Insert(Me.SelectionStart, e.KeyChar)
                 Else
                     ' The typed character replaces the selected, auto-completed tail.
                     strFindStr = Me.Text.Substring(0, Me.SelectionStart) & e.KeyChar

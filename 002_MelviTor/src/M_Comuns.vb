@@ -125,6 +125,11 @@ Public Module M_Comuns
         Catch ex As Exception
             MessageBox.Show(ex.Message, M_Forms.Rutina, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return -1
+        Finally
+            ' Also runs on the Return inside the loop and on an error, so the reader and command
+            ' are always released.
+            If RDR IsNot Nothing Then RDR.Close()
+            If CMD IsNot Nothing Then CMD.Dispose()
         End Try
 
     End Function
@@ -259,12 +264,12 @@ Public Module M_Comuns
 
         'Segons els dos preus que cal treure per pantalla, intento montar-me primer la condició
 
-        If PREU1.Text <> "0" Then
+        If PREU_SQL_1 <> "0" Then
             PREU_1 = True
             CON_SQL = 2
         End If
 
-        If PREU2.Text <> "0" Then
+        If PREU_SQL_2 <> "0" Then
             PREU_2 = True
             CON_SQL = CON_SQL + 1
         End If

@@ -47,10 +47,13 @@ Public Module M_Connexio
         ' Uses file number 1, which must not be open elsewhere. Only the first line, the database
         ' path, is read.
         FileOpen(1, RutaLocal & INI, OpenMode.Input, OpenAccess.Read, OpenShare.Shared)
-        For I = 1 To 1
-            LINIA(I) = LineInput(1)
-        Next
-        FileClose(1)
+        Try
+            For I = 1 To 1
+                LINIA(I) = LineInput(1)
+            Next
+        Finally
+            FileClose(1)
+        End Try
 
         BBDD = LINIA(1)
     End Sub

@@ -62,7 +62,8 @@ Public Module M_Format_RichTextBox
     Public Sub Font_Negreta(ByVal rtb As RichTextBox)
         Dim ft As System.Drawing.Font
         Dim subratllat, cursiva As Boolean
-        ' Requires a selection with a single font, since SelectionFont is Nothing otherwise.
+        ' SelectionFont is Nothing when the selection mixes fonts, and then nothing changes.
+        If rtb.SelectionFont Is Nothing Then Exit Sub
         subratllat = rtb.SelectionFont.Underline
         cursiva = rtb.SelectionFont.Italic
         ft = rtb.SelectionFont
@@ -85,6 +86,7 @@ Public Module M_Format_RichTextBox
         Dim ft As Font
         Dim subratllat, negreta As Boolean
         ' Same rule as Font_Negreta: bold and underline are kept, and italic is toggled.
+        If rtb.SelectionFont Is Nothing Then Exit Sub
         negreta = rtb.SelectionFont.Bold
         subratllat = rtb.SelectionFont.Underline
         ft = rtb.SelectionFont
@@ -123,7 +125,8 @@ Public Module M_Format_RichTextBox
         Dim rtb As New RichTextBox
         ' TEXTE must be valid RTF, otherwise setting Rtf throws.
         rtb.Rtf = TEXTE
-        Return rtb.Text
+        PlainText = rtb.Text
+        rtb.Dispose()
     End Function
 
 
@@ -132,7 +135,8 @@ Public Module M_Format_RichTextBox
         Dim rtb As New RichTextBox
         ' The plain text is wrapped in RTF using the control's default font.
         rtb.Text = TEXTE
-        Return rtb.Rtf
+        RTFText = rtb.Rtf
+        rtb.Dispose()
     End Function
 
 End Module

@@ -14,13 +14,14 @@ Public Module M_Forms
     ''' slot this form does not define keeps the text left by the last form loaded.
     ''' </summary>
     Public Sub Carregar_Missatges(ByVal i_form As Form)
+        Dim DR As OleDb.OleDbDataReader = Nothing
         Try
             Rutina = "Escandall: Messages"
 
             Dim NomF As String = i_form.Name.ToUpper
             Dim CMD As OleDb.OleDbCommand = DL.CreateCommand
             CMD.CommandText = "SELECT F_CONTROL, F_TEXT FROM TEXTS WHERE F_OBJECT = '" & NomF & "' AND F_CONTROL LIKE 'MSG.%' AND F_LANGUAGE = " & V_Language & " ORDER BY F_CONTROL"
-            Dim DR As OleDb.OleDbDataReader = CMD.ExecuteReader
+            DR = CMD.ExecuteReader
             Dim NomC As String
             Dim Num As Short
             Dim Contingut As String
@@ -36,6 +37,7 @@ Public Module M_Forms
             DR.Close() : DR = Nothing
             CMD = Nothing
         Catch ex As Exception
+            If DR IsNot Nothing Then DR.Close()
             MessageBox.Show(ex.Message, Rutina, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -60,12 +62,12 @@ Public Module M_Forms
                 End If
             Next
             ' Row 0 is never selected here. An index past the end throws, and the handler then
-            ' selects the last row instead.
+            ' selects the last row instead, when the grid has one.
             If registre > 0 Then
                 DGV.CurrentCell = DGV.Rows(registre).Cells(C)
             End If
         Catch ex As Exception
-            DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells(C)
+            If DGV.Rows.Count > 0 Then DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells(C)
         End Try
     End Sub
     ''' <summary>
@@ -94,7 +96,8 @@ Public Module M_Forms
                     Carregar_Texts_TabControl_Form(i_form, TC, TP)
                     For Each TPC As Control In TP.Controls
                         If TypeOf TPC Is TextBox Or TypeOf TPC Is ComboBox Or _
-                            TypeOf TPC Is CheckBox Or TypeOf TPC Is MaskedTextBox Then
+                            TypeOf TPC Is CheckBox Or TypeOf TPC Is MaskedTextBox Or _
+                            TypeOf TPC Is DateTimePickerBC Then
                             AddHandler TPC.GotFocus, AddressOf Control_GotFocus
                             AddHandler TPC.LostFocus, AddressOf Control_LostFocus
                         End If
@@ -124,6 +127,7 @@ Public Module M_Forms
         i_IForms.AplicarPermisos()
     End Sub
     Public Sub Carregar_ToolTip(ByVal i_form As Form, ByVal O_TT As ToolTip)
+        Dim DR As OleDb.OleDbDataReader = Nothing
         Try
             Rutina = "Escandall: Textes ToolTip Idiomes"
             If O_TT IsNot Nothing Then
@@ -135,7 +139,7 @@ Public Module M_Forms
             Dim NomF As String = i_form.Name.ToUpper
             Dim CMD As OleDb.OleDbCommand = DL.CreateCommand
             CMD.CommandText = "SELECT F_CONTROL, F_TEXT FROM TEXTS WHERE F_OBJECT = '" & NomF & "' AND F_LANGUAGE = " & V_Language & " AND F_PROPERTY = 'TOOLTIP'"
-            Dim DR As OleDb.OleDbDataReader = CMD.ExecuteReader
+            DR = CMD.ExecuteReader
             Dim NomC, Contingut As String
             Dim cC As Control
             Do While DR.Read = True
@@ -167,6 +171,7 @@ Public Module M_Forms
             Loop
             DR.Close() : DR = Nothing
         Catch ex As Exception
+            If DR IsNot Nothing Then DR.Close()
             MessageBox.Show(ex.Message, Rutina, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -292,13 +297,14 @@ Fin:
         End If
     End Sub
     Public Sub Carregar_Texts_TabControl_Form(ByVal i_form As Form, ByVal tc As TabControl, ByVal tp As TabPage)
+        Dim DR As OleDb.OleDbDataReader = Nothing
         Try
             Rutina = "Escandall: Textes Idiomes"
             Dim NomF As String = i_form.Name.ToUpper
             Dim prefixe As String = tc.Name.ToUpper & "." & tp.Name.ToUpper & "."
             Dim CMD As OleDb.OleDbCommand = DL.CreateCommand
             CMD.CommandText = "SELECT F_CONTROL, F_TEXT FROM TEXTS WHERE F_OBJECT = '" & NomF & "' AND F_CONTROL LIKE '" & prefixe & "%' AND F_LANGUAGE = " & V_Language & " AND F_PROPERTY <> 'TOOLTIP'"
-            Dim DR As OleDb.OleDbDataReader = CMD.ExecuteReader
+            DR = CMD.ExecuteReader
             Dim NomC, Contingut As String
             Dim PosCaracter As Short
             Dim New_Header_Col As DataGridViewColumn
@@ -326,17 +332,19 @@ Fin:
             Loop
             DR.Close() : DR = Nothing
         Catch ex As Exception
+            If DR IsNot Nothing Then DR.Close()
             MessageBox.Show(ex.Message, Rutina, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
     Public Sub Carregar_Texts_Docks_Form(ByVal i_form As Form)
+        Dim DR As OleDb.OleDbDataReader = Nothing
         Try
             Rutina = "Escandall: Carregar_Texts_Docks_Form"
             Dim NomF As String = i_form.Name.ToUpper
             Dim CMD As OleDb.OleDbCommand = DL.CreateCommand
-            CMD.CommandText = "SELECT F_CONTROL, TEXT FROM TEXTS WHERE F_OBJECT = '" & NomF & "' AND F_CONTROL LIKE 'DOCK_%' AND F_LANGUAGE = " & V_Language
-            Dim DR As OleDb.OleDbDataReader = CMD.ExecuteReader
+            CMD.CommandText = "SELECT F_CONTROL, F_TEXT FROM TEXTS WHERE F_OBJECT = '" & NomF & "' AND F_CONTROL LIKE 'DOCK_%' AND F_LANGUAGE = " & V_Language
+            DR = CMD.ExecuteReader
             Dim NomC, Contingut As String
             Dim NomPare As String
             Dim ix As Integer
@@ -347,7 +355,7 @@ Fin:
                 ' TabText of the dock itself.
                 NomPare = Mid(NomC, 1, ix - 1)
                 NomC = Mid(NomC, ix + 1)
-                Contingut = DR("TEXT").ToString
+                Contingut = DR("F_TEXT").ToString
                 If NomC = "" Then
                     CType(i_form.Controls(NomPare), DockContent).TabText = Contingut
                 Else
@@ -358,16 +366,18 @@ Fin:
             Loop
             DR.Close() : DR = Nothing
         Catch ex As Exception
+            If DR IsNot Nothing Then DR.Close()
             MessageBox.Show(ex.Message, Rutina, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Public Sub Carregar_Texts_Form(ByVal i_form As Form)
+        Dim DR As OleDb.OleDbDataReader = Nothing
         Try
             Rutina = "Escandall: Language"
             Dim NomF As String = i_form.Name.ToUpper
             Dim CMD As OleDb.OleDbCommand = DL.CreateCommand
             CMD.CommandText = "SELECT F_CONTROL, F_TEXT FROM TEXTS WHERE F_OBJECT = '" & NomF & "' AND F_LANGUAGE = " & V_Language & " AND F_PROPERTY <> 'TOOLTIP'"
-            Dim DR As OleDb.OleDbDataReader = CMD.ExecuteReader
+            DR = CMD.ExecuteReader
             Dim NomC, Contingut As String
             Dim PosCaracter As Short
             Dim New_Header_Col As DataGridViewColumn
@@ -394,8 +404,9 @@ Fin:
                     Dim IT As ToolStripItem = Ref_ToolStripMenuItem(NomC, C)
                     IT.Text = Contingut
                 Else
-                    ' Any name starting with "G", not just "G_", is read as Grid.ColumnIndex.
-                    If NomC Like "G*" Then
+                    ' Any name starting with "G" and holding a dot, not just "G_", is read as
+                    ' Grid.ColumnIndex.
+                    If NomC Like "G*.*" Then
                         Dim Ctrl As String = NomC
                         NomC = Left(Ctrl, InStr(1, Ctrl, ".") - 1)
                         PosCaracter = Mid(Ctrl, InStr(1, Ctrl, ".") + 1)
@@ -408,6 +419,7 @@ Fin:
             Loop
             DR.Close() : DR = Nothing
         Catch ex As Exception
+            If DR IsNot Nothing Then DR.Close()
             MessageBox.Show(ex.Message, Rutina, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub

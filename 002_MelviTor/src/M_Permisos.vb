@@ -29,32 +29,35 @@ Public Module M_Permisos
         ' A profile code of Nothing is sent as an empty string rather than as a null parameter.
         Comanda.Parameters.AddWithValue("CODI_PER", If(U_PERFIL, ""))
         Registres = Comanda.ExecuteReader  'executem sentencia
-        ' Only the first matching row is read.
-        If Registres.Read Then
-            P_SuperUser = Registres.Item("P_SUPERUSER")
-            ' A superuser gets "W" for every area; that row's own permission columns are ignored.
-            If P_SuperUser Then
-                P_Usuaris = "W"
-                P_Perfils = "W"
-                P_Divises = "W"
-                P_UM = "W"
-                P_Articles = "W"
-                P_Components = "W"
-            Else
-                P_Usuaris = Registres.Item("P_USUARIS")
-                P_Perfils = Registres.Item("P_PERFILS")
-                P_Divises = Registres.Item("P_DIVISES")
-                P_UM = Registres.Item("P_UM")
-                P_Articles = Registres.Item("P_ARTICLES")
-                P_Components = Registres.Item("P_COMPONENTS")
+        Try
+            ' Only the first matching row is read.
+            If Registres.Read Then
+                P_SuperUser = Registres.Item("P_SUPERUSER")
+                ' A superuser gets "W" for every area; that row's own permission columns are ignored.
+                If P_SuperUser Then
+                    P_Usuaris = "W"
+                    P_Perfils = "W"
+                    P_Divises = "W"
+                    P_UM = "W"
+                    P_Articles = "W"
+                    P_Components = "W"
+                Else
+                    P_Usuaris = Registres.Item("P_USUARIS")
+                    P_Perfils = Registres.Item("P_PERFILS")
+                    P_Divises = Registres.Item("P_DIVISES")
+                    P_UM = Registres.Item("P_UM")
+                    P_Articles = Registres.Item("P_ARTICLES")
+                    P_Components = Registres.Item("P_COMPONENTS")
+                End If
             End If
-        End If
-        ' The reader is closed before the menu is touched, so the connection is free for
-        ' ActivarMenu.
-        Registres.Close()
-        Registres = Nothing
-        Comanda.Dispose()
-        Comanda = Nothing
+        Finally
+            ' The reader is closed before the menu is touched, so the connection is free for
+            ' ActivarMenu.
+            Registres.Close()
+            Registres = Nothing
+            Comanda.Dispose()
+            Comanda = Nothing
+        End Try
 
         Dim objecteInterface As Dependencies.I_Principal
         objecteInterface = Formulari_Principal

@@ -78,6 +78,8 @@ Public Class Proves_6_MelviTor
         Igual("PREU>=3", M_Comuns.CONDICIO_PREUS("PREU", P1, P2), "lower price only")
         P2.Text = "12,5"
         Igual("PREU BETWEEN 3 AND 12.5", M_Comuns.CONDICIO_PREUS("PREU", P1, P2), "both prices")
+        P1.Text = "" : P2.Text = ""
+        Igual("", M_Comuns.CONDICIO_PREUS("PREU", P1, P2), "empty boxes, no price")
     End Sub
 
     Public Sub Columnes_Excel_i_files_de_matriu()
@@ -141,9 +143,64 @@ Public Class Proves_6_MelviTor
         Comprova(RTB.SelectionFont.Bold AndAlso RTB.SelectionFont.Italic AndAlso RTB.SelectionFont.Underline, "bold, italic and underline on")
         M_Format_RichTextBox.Font_Negreta(RTB)
         Comprova(Not RTB.SelectionFont.Bold AndAlso RTB.SelectionFont.Italic AndAlso RTB.SelectionFont.Underline, "bold off, the others kept")
+        RTB.Select(0, 2)
+        RTB.SelectionFont = New Font(RTB.Font, FontStyle.Regular)
+        RTB.Select(1, 2)
+        M_Format_RichTextBox.Font_Negreta(RTB)
+        M_Format_RichTextBox.Font_Italica(RTB)
+        Comprova(RTB.SelectionFont Is Nothing, "a selection of two fonts left as it is")
         ' Mono's RichTextBox keeps neither bullets nor indents, so Font_Bullets and Indentacio show nothing here.
         ' Mono ends the text of an RTF document with its closing paragraph mark.
         Igual("hola", M_Format_RichTextBox.PlainText(M_Format_RichTextBox.RTFText("hola")).TrimEnd(), "RTF round trip")
+    End Sub
+
+    Private Sub ExecutarDL(ByVal SQL As String, ByVal ParamArray Valors() As Object)
+        Dim CMD As OleDbCommand = M_Connexio.DL.CreateCommand
+        CMD.CommandText = SQL
+        For Each V In Valors
+            CMD.Parameters.AddWithValue("@P", V)
+        Next
+        CMD.ExecuteNonQuery()
+    End Sub
+
+    Public Sub Textos_de_docks_i_de_controls_en_G()
+        Dim Formulari As New Form
+        Dim Dock As New WeifenLuo.WinFormsUI.Docking.DockContent
+        Dock.Name = "DOCK_A"
+        Dock.TopLevel = False
+        Dim Dins As New Label
+        Dins.Name = "L_A"
+        Dock.Controls.Add(Dins)
+        Dim General As New Label
+        General.Name = "GENERAL"
+        Dim Nom As New Label
+        Nom.Name = "L_NOM"
+        Formulari.Controls.AddRange(New Control() {Dock, General, Nom})
+        Dim Files(,) As String = {{"F_PROVA_DOCK", "DOCK_A."}, {"F_PROVA_DOCK", "DOCK_A.L_A"}, {"F_PROVA_TEXTS", "GENERAL"}, {"F_PROVA_TEXTS", "L_NOM"}}
+        For I As Integer = 0 To 3
+            ExecutarDL("INSERT INTO TEXTS (F_OBJECT, F_CONTROL, F_LANGUAGE, F_TEXT) VALUES (?, ?, ?, ?)", Files(I, 0), Files(I, 1), M_Permisos.V_Language, "Text " & I)
+        Next
+        Try
+            Formulari.Name = "F_PROVA_DOCK"
+            M_Forms.Carregar_Texts_Docks_Form(Formulari)
+            Igual("Text 0", Dock.TabText, "the dock's tab")
+            Igual("Text 1", Dins.Text, "a control in the dock")
+            Formulari.Name = "F_PROVA_TEXTS"
+            M_Forms.Carregar_Texts_Form(Formulari)
+            Igual("Text 2", General.Text, "a control whose name starts with G")
+            Igual("Text 3", Nom.Text, "the row after it")
+            Igual(0, M_Automat.Missatges.Count, "no error shown")
+        Finally
+            ExecutarDL("DELETE FROM TEXTS WHERE F_OBJECT IN (?, ?)", "F_PROVA_DOCK", "F_PROVA_TEXTS")
+        End Try
+    End Sub
+
+    Public Sub Posicio_en_una_graella_buida()
+        Dim Graella As New DataGridView
+        Graella.AllowUserToAddRows = False
+        Graella.Columns.Add("A", "A")
+        M_Forms.Posicio(Graella, 1)
+        Comprova(Graella.CurrentCell Is Nothing, "no row selected")
     End Sub
 
     Public Sub Teclat_de_les_caixes_numeriques()
