@@ -35,7 +35,8 @@ Public Class F_Usuari
         'Guarda el registre Actual.
         Try
 
-            Guardar(DT.Rows(0))
+            'Si el registre s'ha eliminat des d'un altre lloc, la DT ja no el té (veure Guardar).
+            If DT.Rows.Count > 0 Then Guardar(DT.Rows(0))
 
             'Guarda perque ha sortit correctament; aixi neteja l'origen.
             Finalitzar()
@@ -51,6 +52,9 @@ Public Class F_Usuari
             MessageBox.Show(M_Forms.MSG(1), Rutina, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Hand)
             CalRefrescar = True
             'Si estem en aquest punt no sortim! (el cancela).
+            e.Cancel = True
+        Catch ex As Exception
+            'Guardar ja ha mostrat l'error; no sortim, perquè no es perdin les dades.
             e.Cancel = True
         End Try
 
@@ -268,13 +272,14 @@ Public Class F_Usuari
 
             'Mirem si el registre s'ha eliminat
             '|| És que la sentencia Update no ha afectat a cap registre.
-            If DA.Fill(DT) = 0 Then
+            Dim DT_BD As New DataTable
+            If DA.Fill(DT_BD) = 0 Then
                 'Comprovem si s'ha eliminat el registre que estavem editant.
-                If Ex.Row.RowState = DataRowState.Deleted Then
+                If Registre.RowState = DataRowState.Deleted Then
                     'S'ha eliminat el registre que estàvem editant.
 
                     'Actualitzem el DT a Deleted
-                    Ex.Row.AcceptChanges()
+                    Registre.AcceptChanges()
 
                     'Tornem a Iniciar.
                     Guardar(DT.Rows(0))
@@ -283,8 +288,8 @@ Public Class F_Usuari
                     'Els canvis fets es perdràn.
 
                     'Eliminem els canvis de la DT
-                    Ex.Row.Delete()
-                    Ex.Row.AcceptChanges()
+                    Registre.Delete()
+                    Registre.AcceptChanges()
 
                     'Generem l'error i l'enviem al formulari que ens ha cridat.
                     Throw Ex
@@ -301,7 +306,7 @@ Public Class F_Usuari
                 'Check for changes
                 For I = 0 To Me.DT.Columns.Count - 1
                     'mirem la base de dades amb el registre en edició
-                    If DT_R.Item(I, DataRowVersion.Current).ToString <> DT_R.Item(I, DataRowVersion.Original).ToString Then
+                    If DT_BD.Rows(0).Item(I).ToString <> DT_R.Item(I, DataRowVersion.Original).ToString Then
 
                         'Posem els camps canviats en vermell.
                         Select Case DT.Columns(I).ColumnName
@@ -329,6 +334,8 @@ Public Class F_Usuari
         Catch ex As Exception
 
             MessageBox.Show(ex.Message, Rutina, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Hand)
+            'L'enviem al formulari, que no es tanca.
+            Throw
 
         End Try
 

@@ -246,11 +246,14 @@ Public Class F_UsuarisM
             G_1.Enabled = True
 
         Catch ex As Exception
+            G_1.Enabled = True
             MessageBox.Show(ex.Message, Y, MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End Try
     End Sub
 
     Private Sub G1_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles G_1.CellFormatting
+        ' Header cells are formatted too, with row index -1.
+        If e.RowIndex < 0 Then Exit Sub
         Dim Codi_usu As Object = G_1.Rows(e.RowIndex).Cells("CODI_USU").Value
         If CStr(Codi_usu) = M_Permisos.U_CODI Then e.CellStyle.BackColor = Color.LightGreen
     End Sub

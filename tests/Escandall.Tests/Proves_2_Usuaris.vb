@@ -33,6 +33,8 @@ Public Class Proves_2_Usuaris
         Dim Fila = Llista.G_1.Rows.Cast(Of DataGridViewRow).First(Function(R) CStr(R.Cells("CODI_USU").Value) = "ADMIN")
         Igual("Administradors", Fila.Cells("DESCRIPCIO_PER").Value, "profile name")
         Igual("Català", Fila.Cells("DESCRIPCIO_ID").Value, "language name")
+        ' A header cell is formatted with row index -1.
+        Invoca(Llista, "G1_CellFormatting", Llista.G_1, New DataGridViewCellFormattingEventArgs(0, -1, "Codi", GetType(String), New DataGridViewCellStyle))
         Llista.Close()
     End Sub
 
@@ -94,6 +96,35 @@ Public Class Proves_2_Usuaris
         Comprova(Not Usuari.IsDisposed AndAlso Usuari.Visible, "the form stays open")
         Usuari.B_Refrescar.PerformClick()
         Igual("Seu", Usuari.TXT_DESCRIPCIO_USU.Text, "Refrescar reads the other's change")
+        Usuari.Close()
+        Comprova(Usuari.IsDisposed, "closes after Refrescar")
+        Llista.Close()
+    End Sub
+
+    Public Sub Un_usuari_esborrat_alhora_avisa_i_tanca_despres()
+        Consulta("INSERT INTO USUARIS (CODI_USU, DESCRIPCIO_USU, PERFIL_USU) VALUES (?, ?, ?)", "0000000009", "Esborrable", "0000000002")
+        Dim Llista = ObrirLlista()
+        Dim Usuari = ObrirUsuari(Llista, "0000000009")
+        Usuari.TXT_DESCRIPCIO_USU.Text = "Meu"
+        Usuari.TXT_DESCRIPCIO_USU.DataBindings("Text").WriteValue()
+        Consulta("DELETE FROM USUARIS WHERE CODI_USU = ?", "0000000009")
+        Usuari.Close()
+        Igual(M_Forms.MSG(1), M_Automat.Missatges.Single, "concurrency message")
+        Comprova(Not Usuari.IsDisposed, "the form stays open")
+        Usuari.Close()
+        Comprova(Usuari.IsDisposed, "closes the second time")
+        Llista.Close()
+    End Sub
+
+    Public Sub Un_error_en_desar_avisa_i_no_tanca()
+        Dim Llista = ObrirLlista()
+        Dim Usuari = ObrirUsuari(Llista, "0000000001")
+        Usuari.TXT_CODI_USU.Text = "ADMIN"
+        Usuari.TXT_CODI_USU.DataBindings("Text").WriteValue()
+        Usuari.Close()
+        Igual(1, M_Automat.Missatges.Count, "the error shown")
+        Comprova(Not Usuari.IsDisposed AndAlso Usuari.TXT_CODI_USU.Text = "ADMIN", "the form stays open with the edit")
+        Usuari.B_Refrescar.PerformClick()
         Usuari.Close()
         Comprova(Usuari.IsDisposed, "closes after Refrescar")
         Llista.Close()
