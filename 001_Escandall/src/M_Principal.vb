@@ -44,11 +44,16 @@ Module M_Principal
         CMD.Parameters.AddWithValue("@PARAMETRE_CFG", PARAMETRE_STR)
         If TR IsNot Nothing Then CMD.Transaction = TR
         REG = CMD.ExecuteReader()
-        If REG.Read Then
-            Return REG("VALOR_CFG")
-        Else
-            Return ""
-        End If
+        Try
+            If REG.Read Then
+                Return REG("VALOR_CFG")
+            Else
+                Return ""
+            End If
+        Finally
+            REG.Close()
+            CMD.Dispose()
+        End Try
         '
     End Function
 End Module

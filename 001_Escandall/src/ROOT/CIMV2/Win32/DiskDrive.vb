@@ -239,14 +239,14 @@ Namespace ROOT.CIMV2.Win32
                 End Get
             End Property
             Public Overridable Sub CopyTo(ByVal array As System.Array, ByVal index As Integer) Implements ICollection.CopyTo
-                ' Copies the raw ManagementObjects first, then overwrites each slot with a
+                ' Copies the raw ManagementObjects first, then overwrites each slot it filled with a
                 ' DiskDrive. The array's element type must accept both, such as Object() or
                 ' Component(); a DiskDrive() array fails on the first copy.
                 privColObj.CopyTo(array, index)
 
                 Dim nCtr As Integer
 
-                For nCtr = 0 To array.Length - 1
+                For nCtr = index To index + privColObj.Count - 1
                     array.SetValue(New DiskDrive(CType(array.GetValue(nCtr), System.Management.ManagementObject)), nCtr)
                 Next
             End Sub
@@ -712,7 +712,8 @@ Namespace ROOT.CIMV2.Win32
                 Dim arrEnumVals As System.Array = CType(curObj("Capabilities"), System.Array)
                 Dim counter As Integer = 0
                 ' Sized from the WMI array: n values give upper bound n - 1. An empty WMI array
-                ' yields an empty result, not Nothing.
+                ' yields an empty result, and no value yields Nothing.
+                If arrEnumVals Is Nothing Then Return Nothing
                 Dim arrEnumNames(arrEnumVals.Length - 1) As DiskDrive.CapabilitiesValues
                 For counter = 0 To arrEnumVals.Length - 1
                     ' Each element is converted to Integer and then cast, so any number, defined
@@ -1271,7 +1272,7 @@ Namespace ROOT.CIMV2.Win32
 
             tempString = dmtfDate.Substring(22, 3)
 
-            If tempString <> "******" Then
+            If tempString <> "***" Then
                 tempString = dmtfDate.Substring(21, 4)
                 Try
                     ' The sign and the three digits are parsed together, so "+060" gives 60 and
@@ -1665,7 +1666,8 @@ Namespace ROOT.CIMV2.Win32
                 Dim arrEnumVals As System.Array = CType(curObj("PowerManagementCapabilities"), System.Array)
                 Dim counter As Integer = 0
                 ' One enum entry per WMI element, in the same order. An empty WMI array gives an
-                ' empty result.
+                ' empty result, and no value gives Nothing.
+                If arrEnumVals Is Nothing Then Return Nothing
                 Dim arrEnumNames(arrEnumVals.Length - 1) As DiskDrive.PowerManagementCapabilitiesValues
                 For counter = 0 To arrEnumVals.Length - 1
                     arrEnumNames(counter) = CType(System.Convert.ToInt32(arrEnumVals.GetValue(counter)), PowerManagementCapabilitiesValues)

@@ -593,12 +593,12 @@ Namespace ROOT.CIMV2.Win32
             'Implementation of ICollection.CopyTo. Just
             ' call the contained collections methods
             Public Overridable Sub CopyTo(ByVal array As System.Array, ByVal index As Integer) Implements System.Collections.ICollection.CopyTo
-                ' The array first receives the raw ManagementObjects and then has each slot
-                ' replaced by a wrapper. Its element type must therefore accept both, such as
+                ' The array first receives the raw ManagementObjects and then has each slot they
+                ' filled replaced by a wrapper. Its element type must therefore accept both, such as
                 ' Object, or SetValue throws.
                 Me.privColObj.CopyTo(array, index)
                 Dim i As Integer
-                For i = 0 To CType((array.Length - 1),Integer) Step 1
+                For i = index To CType((index + Me.privColObj.Count - 1),Integer) Step 1
                     array.SetValue(New DiskDrivePhysicalMedia(CType(array.GetValue(i),System.Management.ManagementObject)), i)
                 Next
             End Sub

@@ -811,7 +811,7 @@ Namespace ROOT.CIMV2.Win32
             ' whole minute.
             Dim tickOffset As Long = CType((tempts.Ticks / TimeSpan.TicksPerMinute),Long)
             tempString = dmtf.Substring(22, 3)
-            If ((tempString = "******") = false) Then
+            If ((tempString = "***") = false) Then
                 ' The sign and the three digits are parsed together, so "-300" yields -300 and
                 ' "+060" yields 60.
                 tempString = dmtf.Substring(21, 4)
@@ -1115,14 +1115,14 @@ Namespace ROOT.CIMV2.Win32
             End Property
             
             ''' <summary>
-            ''' Copies the raw objects first and then replaces each array slot with a wrapper. The
+            ''' Copies the raw objects first and then replaces each slot it filled with a wrapper. The
             ''' array's element type must therefore accept both ManagementObject and PhysicalMedia,
             ''' as Object does.
             ''' </summary>
             Public Overridable Sub CopyTo(ByVal array As System.Array, ByVal index As Integer) Implements System.Collections.ICollection.CopyTo
                 privColObj.CopyTo(array, index)
-                Dim i As Integer = 0
-                Do While (i < array.Length)
+                Dim i As Integer = index
+                Do While (i < index + privColObj.Count)
                     array.SetValue(New PhysicalMedia(CType(array.GetValue(i),System.Management.ManagementObject)), i)
                     i = (i + 1)
                 Loop
