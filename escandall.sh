@@ -17,8 +17,8 @@ preparar_carpeta() {   # $1: working folder
         mkdir -p "$DADES"
         printf 'c:\\welnoria_escandall\\escandall.mdb\r\n' > "$DADES/escandall.ini"
     fi
-    [ -f "$DADES/escandall.mdb" ] || sqlite3 "$DADES/escandall.mdb" < "$ARREL/001_Escandall/data/escandall.sql"
-    [ -f "$DADES/DadesLocals.mdb" ] || sqlite3 "$DADES/DadesLocals.mdb" < "$ARREL/001_Escandall/data/DadesLocals.sql"
+    [ -f "$DADES/escandall.mdb" ] || sqlite3 "$DADES/escandall.mdb" < "$ARREL/Escandall/data/escandall.sql"
+    [ -f "$DADES/DadesLocals.mdb" ] || sqlite3 "$DADES/DadesLocals.mdb" < "$ARREL/Escandall/data/DadesLocals.sql"
 }
 
 # The licence server stand-in (it always refuses), reached through http_proxy.
