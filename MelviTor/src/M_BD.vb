@@ -6,10 +6,9 @@ Public Module M_BD
     Public Function Forat(TAULA As String, CAMP As String, tamany As Int16) As String
         Dim COM As OleDb.OleDbCommand
         Dim RD As OleDb.OleDbDataReader
-        Dim SQL_CODI, CODI As String
+        Dim SQL_CODI As String
         Dim I As Double
 
-        CODI = ""
         COM = Nothing
         RD = Nothing
         SQL_CODI = ""
@@ -39,17 +38,16 @@ Public Module M_BD
         COM = Nothing
         ' Pads with zeros to tamany and keeps the rightmost tamany characters. For example, 3 with
         ' tamany 4 gives "0003", and 1234 with tamany 3 gives "234".
-        Return Right(CStr(CStr(I).PadLeft(tamany, "0")), tamany)
+        Return Right(CStr(I).PadLeft(tamany, "0"), tamany)
     End Function
 
 
     Public Function Nou_Codi_String_Ultim(TAULA As String, CAMP As String, tamany As Int16) As String
         Dim COM As OleDb.OleDbCommand
         Dim RD As OleDb.OleDbDataReader
-        Dim SQL_CODI, CODI As String
+        Dim SQL_CODI As String
         Dim I As Long
 
-        CODI = ""
         COM = Nothing
         RD = Nothing
         SQL_CODI = ""
@@ -78,7 +76,7 @@ Public Module M_BD
         COM.Dispose()
         COM = Nothing
         ' Same padding as Forat. For example, a maximum of 41 with tamany 4 gives "0042".
-        Return Right(CStr(CStr(I).PadLeft(tamany, "0")), tamany)
+        Return Right(CStr(I).PadLeft(tamany, "0"), tamany)
     End Function
 
 

@@ -81,9 +81,8 @@ Public Module M_Class
         Public Sub AutoComplete(ByVal e As KeyPressEventArgs, Optional ByVal blnLimitToList As Boolean = False)
             Dim strFindStr As String
             Dim intIdx As Integer = -1
-            ' Chr(8) is backspace. With the caret at position 0 or 1, backspace clears the whole
-            ' text.
-            If e.KeyChar = Chr(8) Then
+            ' With the caret at position 0 or 1, backspace clears the whole text.
+            If e.KeyChar = ControlChars.Back Then
                 If Me.SelectionStart <= 1 Then
                     Me.Text = ""
                     Return
@@ -105,7 +104,6 @@ Public Module M_Class
                     strFindStr = Me.Text.Substring(0, Me.SelectionStart) & e.KeyChar
                 End If
             End If
-            intIdx = -1
 
             ' Search the string in the Combo Box list.
             intIdx = Me.FindString(strFindStr)

@@ -34,7 +34,6 @@ Public Module M_Comuns
         ' Returns the lowest free code as a zero-padded string. For example, codes 0000000001,
         ' 0000000002 and 0000000004 give "0000000003", and an empty table gives "0000000001". Any
         ' error returns -1, so the result is an Object.
-        Dim NDIGITS = True
 
         Dim NOM_CAMP As String = ""
         Dim CMD As OleDb.OleDbCommand
@@ -82,7 +81,7 @@ Public Module M_Comuns
                 ' every code keeps the same ten-digit width.
                 SQL = "SELECT " & NOM_CAMP & " AS CODI FROM " & TAULA & " WHERE " & NOM_CAMP & " > '" & SQL_Dig.PadLeft(DIGITS, "0") & "' ORDER BY " & NOM_CAMP
             Else
-                If DIGIT_SEL = NDIGITS Then
+                If DIGIT_SEL = True Then
                     SQL = "SELECT " & NOM_CAMP & " AS CODI FROM " & TAULA & " WHERE " & NOM_CAMP & " > 0 ORDER BY " & NOM_CAMP
                 End If
             End If
@@ -359,8 +358,8 @@ Public Module M_Comuns
         For I As Integer = 1 To Registres
             Trobat = False
             ' Stops at the first mismatching column. With Columnes = 0 no row can match.
-            For IcI As Integer = 1 To Columnes
-                If Objecte_Original(IcI, I) = Objecte_Valors(IcI) Then
+            For Columna As Integer = 1 To Columnes
+                If Objecte_Original(Columna, I) = Objecte_Valors(Columna) Then
                     Trobat = True
                 Else
                     Trobat = False

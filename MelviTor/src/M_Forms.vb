@@ -123,8 +123,7 @@ Public Module M_Forms
             i_form.Text = i_form.Text & " (" & instancies & ")"
         End If
         ' The form must implement IForms. This cast and the call are outside any Try.
-        Dim i_IForms As IForms = i_Form
-        i_IForms.AplicarPermisos()
+        CType(i_Form, IForms).AplicarPermisos()
     End Sub
     Public Sub Carregar_ToolTip(ByVal i_form As Form, ByVal O_TT As ToolTip)
         Dim DR As OleDb.OleDbDataReader = Nothing
@@ -263,7 +262,6 @@ Fin:
         ' including keys that went through the Enter and Escape branches.
         If C.Name Like "TXTN*" Then
             Dim txt As TextBox = CType(C, TextBox)
-            Dim DONCHAR As Char = e.KeyChar
             If IsNumeric(e.KeyChar) And e.KeyChar <> "-" Then
                 ' A digit is accepted only if the resulting text is still numeric. For example,
                 ' "12" plus "3" gives "123", which is accepted.
@@ -507,15 +505,14 @@ Fin:
                 Case "F_SUBINICI"
                     Return Nothing
                 Case Else
-                    Dim IForms_TT As IForms_TT = i_form : Return IForms_TT.ControlToolTip
+                    Return CType(i_form, IForms_TT).ControlToolTip
             End Select
         Catch
             Return Nothing
         End Try
     End Function
     Public Sub Form_Requery(ByVal sender As Object)
-        Dim i_Forms As IForms = sender
-        i_Forms.Refrescar()
+        CType(sender, IForms).Refrescar()
     End Sub
     Public Function Carregar_Parametres_Report(ByVal Report As String, ByVal Idioma As Short) As Dictionary(Of String, String)
         Dim Dic As New Dictionary(Of String, String)
