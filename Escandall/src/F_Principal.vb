@@ -45,10 +45,10 @@ Public Class F_Principal
     Private Sub F_Principal_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Try
-            M_Forms.Rutina = "Escandall by ZALTAREX 1.06"
+            M_Forms.Rutina = M_Forms.VERSIO
             M_Connexio.Conectar()
 
-            If M_Connexio.OFFLINE Then Me.Text = "Escandall by ZALTAREX 1.06" & " " & "[OFFLINE]" Else Me.Text = "Escandall by ZALTAREX 1.06"
+            If M_Connexio.OFFLINE Then Me.Text = M_Forms.VERSIO & " [OFFLINE]" Else Me.Text = M_Forms.VERSIO
 
             'Visibilitat Inicial dels Menus
             ActivarMenu(True)

@@ -8,7 +8,6 @@ Module M_Menus
         Dim CMD As OleDbCommand = BD.CreateCommand()
         Dim AFECTATS As Long
         Dim FRM As Form
-        Dim Tolo As ToolTip
         '
         SQL = "UPDATE USUARIS SET IDIOMA_USU = " & LANGUAGE & " WHERE CODI_USU = ?"
         CMD.CommandText = SQL
@@ -18,8 +17,7 @@ Module M_Menus
             V_Language = LANGUAGE
             U_IDIOMA = LANGUAGE
             For Each FRM In My.Application.OpenForms
-                Tolo = Ref_Tooltip(FRM)
-                Carregar_Form(FRM, Tolo)
+                Carregar_Form(FRM, Ref_Tooltip(FRM))
             Next
             F_Principal.M_Catala.Checked = False
             F_Principal.M_Castella.Checked = False
