@@ -84,14 +84,14 @@ Public Class F_Usuari
 
     Private Function CUsuari(ByVal COM As OleDbCommand) As String
 
-        Dim OPEN As String
+        Dim Codi As String
         If TypeOf Me.Tag Is DataRowView Then
-            OPEN = CType(Me.Tag, DataRowView)("CODI_USU").ToString
+            Codi = CType(Me.Tag, DataRowView)("CODI_USU").ToString
         Else
-            OPEN = CType(Me.Tag, DataRow)("CODI_USU").ToString
+            Codi = CType(Me.Tag, DataRow)("CODI_USU").ToString
         End If
 
-        COM.Parameters.AddWithValue("CODI_USU", OPEN)
+        COM.Parameters.AddWithValue("CODI_USU", Codi)
 
         Dim SQL = "SELECT * FROM " _
                 & "USUARIS" _
@@ -107,9 +107,7 @@ Public Class F_Usuari
 
 #Region "Usuari"
         'Creem el SQL de consulta principal amb el que omplirem el DT
-        Dim COM As New OleDbCommand
-
-        COM = M_Connexio.BD.CreateCommand
+        Dim COM As OleDbCommand = M_Connexio.BD.CreateCommand
         COM.CommandText = CUsuari(COM)
 
         DA.SelectCommand = COM  'Li indiquem al DataAdapter el SQL que li pertoca.
@@ -126,8 +124,7 @@ Public Class F_Usuari
 #Region "Perfil"
 
         'Carreguem Perfils CMB_PERFIL_USU
-        Dim COM_PER As New OleDbCommand
-        COM_PER = M_Connexio.BD.CreateCommand      'Predefinit a class Connexió
+        Dim COM_PER As OleDbCommand = M_Connexio.BD.CreateCommand      'Predefinit a class Connexió
         COM_PER.CommandText = M_BD.CPerfils_CMB
         DA_PER.SelectCommand = COM_PER
         DA_PER.Fill(DT_PER)
@@ -137,7 +134,6 @@ Public Class F_Usuari
 #Region "Idiomes"
         'Carreguem Idiomes CMB_IDIOMA_USU
         Dim COM_IDI As OleDbCommand
-        COM_IDI = New OleDbCommand
         COM_IDI = M_Connexio.BD.CreateCommand      'Predefinit a class Connexió
         COM_IDI.CommandText = M_BD.CIdiomes_CMB
         DA_IDI.SelectCommand = COM_IDI

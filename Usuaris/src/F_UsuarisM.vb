@@ -38,9 +38,7 @@ Public Class F_UsuarisM
 #Region "G1"
 
     Private Sub G1_Init()
-        Dim CMD As OleDb.OleDbCommand = New OleDb.OleDbCommand
-
-        CMD = M_Connexio.BD.CreateCommand
+        Dim CMD As OleDb.OleDbCommand = M_Connexio.BD.CreateCommand
         CMD.CommandText = CUsuarisM()
         DA.SelectCommand = CMD
         DA.Fill(DT)
@@ -131,26 +129,26 @@ Public Class F_UsuarisM
     End Sub
 
     Private Sub B_Esborrar_Click(sender As Object, e As EventArgs) Handles B_Esborrar.Click
-        Dim Y As String = Me.Text
+        Dim Titol As String = Me.Text
         Try
             Dim ResMessage As DialogResult = Windows.Forms.DialogResult.No
             Dim Esborrat As Boolean = False
             Dim Usua As String = ""
 
             'MSG 01
-            ResMessage = MessageBox.Show(M_Forms.MSG(1) & " " & G_1.Item("CODI_USU", G_1.CurrentRow.Index).Value.ToString & " ?", Y, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+            ResMessage = MessageBox.Show(M_Forms.MSG(1) & " " & G_1.Item("CODI_USU", G_1.CurrentRow.Index).Value.ToString & " ?", Titol, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
             If ResMessage = Windows.Forms.DialogResult.Yes Then
                 Usua = G_1.Item("CODI_USU", G_1.CurrentRow.Index).Value.ToString
                 ' ADMIN is matched in any letter case; the signed-in user's code is matched
                 ' exactly.
                 If UCase(Usua) = "ADMIN" Or Usua = M_Permisos.U_CODI Then
                     'MSG 03
-                    MessageBox.Show(M_Forms.MSG(3), Y, MessageBoxButtons.OK, MessageBoxIcon.Hand)
+                    MessageBox.Show(M_Forms.MSG(3), Titol, MessageBoxButtons.OK, MessageBoxIcon.Hand)
                 Else
                     Esborrat = M_Usuaris.Esborrar_Usuari(Usua)
                     If Not Esborrat Then
                         'MSG 02
-                        MessageBox.Show(M_Forms.MSG(2), Y, MessageBoxButtons.OK, MessageBoxIcon.Hand)
+                        MessageBox.Show(M_Forms.MSG(2), Titol, MessageBoxButtons.OK, MessageBoxIcon.Hand)
                     Else
                         ' The list is reloaded only when the deletion reports success.
                         Me.Refrescar()
@@ -159,7 +157,7 @@ Public Class F_UsuarisM
             End If
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message, Y, MessageBoxButtons.OK, MessageBoxIcon.Hand)
+            MessageBox.Show(ex.Message, Titol, MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End Try
     End Sub
 
@@ -198,18 +196,16 @@ Public Class F_UsuarisM
     End Sub
 
     Private Sub B_Nou_Click(sender As Object, e As EventArgs) Handles B_Nou.Click
-        Dim Y As String = Me.Text
+        Dim Titol As String = Me.Text
         Try
 
             Dim FRM As F_Usuari = New F_Usuari
             Dim PanellDock As WeifenLuo.WinFormsUI.Docking.DockPanel = Nothing
-            Dim Text As Object
             Dim MainFM As Dependencies.I_Principal = Me.MdiParent
             If MainFM.Classe_F_Principal(Me.MdiParent) Then PanellDock = MainFM.DPanel
-            Text = M_Usuaris.Crear_Usuari
             ' Tag carries the value from Crear_Usuari here, while editing passes the current
             ' DataRowView.
-            FRM.Tag = Text
+            FRM.Tag = M_Usuaris.Crear_Usuari
             FRM.AZ_5333883349634344 = Me.AZ_5333883349634344
             FRM.MyCaller = Me
             FRM.Show(PanellDock)
@@ -218,28 +214,26 @@ Public Class F_UsuarisM
             Refrescar()
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message, Y, MessageBoxButtons.OK, MessageBoxIcon.Hand)
+            MessageBox.Show(ex.Message, Titol, MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End Try
     End Sub
 
     Private Sub G1_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles G_1.CellDoubleClick
-        Dim Y As String = ""
+        Dim Titol As String = ""
         Try
             ' The grid is disabled while the editing form opens, so extra double-clicks are not
             ' handled meanwhile.
             G_1.Enabled = False
             Dim FRM As F_Usuari = New F_Usuari
             Dim PanellDock As WeifenLuo.WinFormsUI.Docking.DockPanel = Nothing
-            Dim Text As Object
             Dim MainFM As Dependencies.I_Principal = Me.MdiParent
             If MainFM.Classe_F_Principal(Me.MdiParent) Then PanellDock = MainFM.DPanel
 
-            Y = Me.Text
-            ' BS.Current follows the grid's current row even after sorting or filtering.
-            Text = BS.Current
+            Titol = Me.Text
 
             FRM.AZ_5333883349634344 = Me.AZ_5333883349634344
-            FRM.Tag = Text
+            ' BS.Current follows the grid's current row even after sorting or filtering.
+            FRM.Tag = BS.Current
             FRM.MyCaller = Me
             FRM.Show(PanellDock)
             FRM.MdiParent = Me.MdiParent
@@ -247,7 +241,7 @@ Public Class F_UsuarisM
 
         Catch ex As Exception
             G_1.Enabled = True
-            MessageBox.Show(ex.Message, Y, MessageBoxButtons.OK, MessageBoxIcon.Hand)
+            MessageBox.Show(ex.Message, Titol, MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End Try
     End Sub
 
