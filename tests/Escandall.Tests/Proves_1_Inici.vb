@@ -1,5 +1,5 @@
 ''' <summary>
-''' Start, login and licence check (jobs 1 to 3), through F_Principal as Sub Main starts it.
+''' Start, login and licence check, through F_Principal as Sub Main starts it.
 ''' </summary>
 Public Class Proves_1_Inici
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Users (job 6): F_UsuarisM and F_Usuari as Mestres > Usuaris opens them, signed in as ADMIN and
+''' Users: F_UsuarisM and F_Usuari as Mestres > Usuaris opens them, signed in as ADMIN and
 ''' with the licence gate opened by the test itself.
 ''' </summary>
 Public Class Proves_2_Usuaris

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The other masters' and the articles' list forms, Ajuda and the docks (jobs 7 to 9).
+''' The other masters' and the articles' list forms, Ajuda and the docks.
 ''' </summary>
 Public Class Proves_3_Llistes
 

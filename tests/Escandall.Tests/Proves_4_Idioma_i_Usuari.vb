@@ -1,5 +1,5 @@
 ''' <summary>
-''' Language and change of user (jobs 4 and 5), through F_Principal's own handlers.
+''' Language and change of user, through F_Principal's own handlers.
 ''' </summary>
 Public Class Proves_4_Idioma_i_Usuari
 

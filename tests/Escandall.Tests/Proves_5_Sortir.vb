@@ -1,5 +1,5 @@
 ''' <summary>
-''' Sortir (job 10): the children, the docks and the connections close.
+''' Sortir: the children, the docks and the connections close.
 ''' </summary>
 Public Class Proves_5_Sortir
 

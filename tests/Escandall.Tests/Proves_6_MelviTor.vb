@@ -1,5 +1,5 @@
 ''' <summary>
-''' MelviTor's public calls (job 11) on the program's data. Each change to the data runs inside a
+''' MelviTor's public calls on the program's data. Each change to the data runs inside a
 ''' transaction (M_Connexio.TR, which the calls join) that is rolled back.
 ''' </summary>
 Public Class Proves_6_MelviTor
